@@ -7,7 +7,7 @@ Imports System.Data.OleDb
 Imports C1.Win.C1FlexGrid
 Imports System.Data.SqlClient
 
-Module Module1
+Public Module Module1
 
     Public kcode As Integer
     Public txtcode As String
