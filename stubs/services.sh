@@ -1,0 +1,26 @@
+#!/usr/bin/env bash
+# Starts what the programs and tests need when it is not running: PostgreSQL (Debian's cluster),
+# the velrero database (db/velrero.sql, applied through the SQL Server stand-in's translation)
+# and the SQL Server stand-in on 127.0.0.1:1433 (stubs/sqlserver, built by build.sh).
+set -euo pipefail
+top=$(cd "$(dirname "$0")/.." && pwd)
+logs=$top/dist/logs
+mkdir -p "$logs"
+
+listening() { (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev/null; }
+
+if ! pg_isready -q -h /var/run/postgresql; then
+  cluster=$(pg_lsclusters -h | awk 'NR == 1 { print $1 " " $2 }')
+  pg_ctlcluster $cluster start
+  for _ in $(seq 30); do pg_isready -q -h /var/run/postgresql && break; sleep 1; done
+fi
+user=$(id -un)
+if [ "$user" != postgres ] && ! su postgres -c "psql -tAc \"select 1 from pg_roles where rolname = '$user'\"" | grep -q 1; then
+  su postgres -c "createuser -s $user"
+fi
+dotnet "$top/dist/stubs/sqlserver/sqlserver.dll" --setup "$top/db/velrero.sql"
+
+if ! listening "${TDS_PORT:-1433}"; then
+  nohup dotnet "$top/dist/stubs/sqlserver/sqlserver.dll" >> "$logs/sqlserver.log" 2>&1 &
+  for _ in $(seq 30); do listening "${TDS_PORT:-1433}" && break; sleep 0.5; done
+fi
