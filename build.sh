@@ -7,6 +7,13 @@ cd "$(dirname "$0")"
 dotnet build SHOPPERS.slnx -nologo -v q -clp:ErrorsOnly
 [ -d install ] && cp -r install/. dist/
 
+# The X11 stand-in for user32/gdi32 (stubs/win32), beside every CYDERIX.dll that picmarg runs from.
+mkdir -p dist/stubs/native
+gcc -shared -fPIC -O2 -o dist/stubs/native/libshoppers_win32.so stubs/win32/win32.c -lX11 -l:libgdiplus.so.0
+find dist tests examples -name CYDERIX.dll 2>/dev/null | while read -r dll; do
+  cp dist/stubs/native/libshoppers_win32.so "$(dirname "$dll")/"
+done
+
 # A 1x1 white 24-bit BMP.
 blank_bmp() {
   printf 'BM\x3a\0\0\0\0\0\0\0\x36\0\0\0\x28\0\0\0\x01\0\0\0\x01\0\0\0\x01\0\x18\0\0\0\0\0\x04\0\0\0\x13\x0b\0\0\x13\x0b\0\0\0\0\0\0\0\0\0\0\xff\xff\xff\0' > "$1"

@@ -13,7 +13,7 @@ Imports System.Data
 Imports System.Data.SqlClient
 Imports Microsoft.VisualBasic
 
-Module Module1
+Public Module Module1
     Public kcode As Integer
     Public xkcode As String
     Public oleDa As OleDb.OleDbDataAdapter
@@ -144,11 +144,4 @@ Module Module1
     Public cb1(100) As CheckBox
     Public seltit(100) As String
 
-    ''' <summary>
-    ''' ShowDialog blocks here until member_set closes.
-    ''' </summary>
-    Public Sub main()
-        Dim SOX As New member_set
-        SOX.ShowDialog()
-    End Sub
 End Module

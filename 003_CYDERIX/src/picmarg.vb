@@ -90,10 +90,10 @@ Public Class picmarg
         ' Without a logo the text y is 39 + QR height. With a logo, YCtl = QR height + 63 and the
         ' text y is YCtl + logo height. For example, a QR 100 high and a logo 50 high give 163 +
         ' 50 = 213.
-        If Dir("..\..\BelveRen\bin\logo.bmp") = "" Then
+        If Dir("..\..\VELRERO_SHOPPERS_member_input\bin\logo.bmp") = "" Then
             YCtl = 39
         Else
-            Dim imgf1 As New System.IO.FileStream("..\..\BelveRen\bin\logo.bmp", System.IO.FileMode.Open)
+            Dim imgf1 As New System.IO.FileStream("..\..\VELRERO_SHOPPERS_member_input\bin\logo.bmp", System.IO.FileMode.Open)
             PictureBox3.Image = Image.FromStream(imgf1)
             YCtl = W_t + 24 + 24 + 15
 
@@ -109,8 +109,8 @@ Public Class picmarg
         End If
         Application.DoEvents()
         TextBox1.Text = YCtl + W_t
-        ' This focus raises TextBox1_GotFocus, which reads the text y from TextBox1.
-        TextBox1.Focus()
+        ' Showing the form focuses TextBox1, its first tab stop, and TextBox1_GotFocus then reads the
+        ' text y from it. (A Focus call here raised GotFocus under Mono before the form was on screen.)
     End Sub
 
     ''' <summary>

@@ -1,4 +1,4 @@
-Module color_set
+Public Module color_set
 
     ''' <summary>
     ''' Fills themes 1 to 12; index 0 is left untouched.
