@@ -10,8 +10,8 @@ dotnet build SHOPPERS.slnx -nologo -v q -clp:ErrorsOnly
 # The X11 stand-in for user32/gdi32 (stubs/win32), beside every CYDERIX.dll that picmarg runs from.
 mkdir -p dist/stubs/native
 gcc -shared -fPIC -O2 -o dist/stubs/native/libshoppers_win32.so stubs/win32/win32.c -lX11 -l:libgdiplus.so.0
-find dist tests examples -name CYDERIX.dll 2>/dev/null | while read -r dll; do
-  cp dist/stubs/native/libshoppers_win32.so "$(dirname "$dll")/"
+for dll in dist/*/bin/CYDERIX.dll tests/*/bin/Debug/CYDERIX.dll examples/*/bin/CYDERIX.dll; do
+  if [ -f "$dll" ]; then cp dist/stubs/native/libshoppers_win32.so "$(dirname "$dll")/"; fi
 done
 
 # A 1x1 white 24-bit BMP.
@@ -29,6 +29,6 @@ bitmaps VELRERO_SHOPPERS_search top kensaku backgrand b030 b031 b090 b091 m106 m
 bitmaps SHOPPERS_MAILOR b010 b011 b090 b091 b150 b151
 
 for bin in meldeno SHOPPERS_DATBASE_CHACK SHOPPERS_BACKUP_RECOVERY SHOPPERS_MAILOR; do
-  [ -d "dist/$bin/bin" ] && mkdir -p "dist/$bin/bin/c:"
+  if [ -d "dist/$bin/bin" ]; then mkdir -p "dist/$bin/bin/c:"; fi
 done
 exit 0

@@ -12,7 +12,9 @@ Public Class PostalCodeImportTests
         Using f As New meldeno.Form1()
             Handler.Call(f, "Button4_Click")
         End Using
-        FileClose()
+        ' Button4 leaves its files open (the program ends with it); close them as the exit would.
+        GetType(FileSystem).GetMethod("CloseAllFiles", BindingFlags.NonPublic Or BindingFlags.Static, Nothing, {GetType(Assembly)}, Nothing).
+            Invoke(Nothing, {GetType(meldeno.Form1).Assembly})
 
         Dim rows = Db.Rows("SELECT * from 郵便番号 ORDER by 郵便番号")
         Assert.Equal(2, rows.Count)
