@@ -27,6 +27,7 @@ bitmaps VELROREX menu backgrand m010 m011 m020 m021 m030 m031 m040 m041 m050 m05
 bitmaps VELRERO_SHOPPERS_member_input top touroku backgrand b010 b011 b030 b031 b040 b041 b090 b091 b120 b121 b123
 bitmaps VELRERO_SHOPPERS_search top kensaku backgrand b030 b031 b090 b091 m106 m206
 bitmaps SHOPPERS_MAILOR b010 b011 b090 b091 b150 b151
+[ -d examples/select_report/bin ] && blank_bmp examples/select_report/bin/top.bmp
 
 for bin in meldeno SHOPPERS_DATBASE_CHACK SHOPPERS_BACKUP_RECOVERY SHOPPERS_MAILOR; do
   if [ -d "dist/$bin/bin" ]; then mkdir -p "dist/$bin/bin/c:"; fi

@@ -2,7 +2,7 @@ Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Document
 
 ''' <summary>
-''' One label per row of the query in SQLtext. Rows come from an OleDb reader that FetchData reads
+''' One label per row of the query in SQLtext. Rows come from a SqlClient reader that FetchData reads
 ''' one at a time, not from a bound data source.
 ''' </summary>
 Public Class ActiveReport3
@@ -19,8 +19,8 @@ Public Class ActiveReport3
 
     Private m_cnnString As String
     Private sqlString As String
-    Private m_reader As System.Data.OleDb.OleDbDataReader
-    Private m_cnn As System.Data.OleDb.OleDbConnection
+    Private m_reader As System.Data.SqlClient.SqlDataReader
+    Private m_cnn As System.Data.SqlClient.SqlConnection
 
     Public Sub New()
         MyBase.New()
@@ -71,13 +71,13 @@ Public Class ActiveReport3
     ''' stay in fields for FetchData to read.
     ''' </summary>
     Private Sub ActiveReport3_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart
-        m_cnnString = "Provider=SQLOLEDB.1;Integrated Security=SSPI;Persist Security Info=False;Initial Catalog=velrero;Data Source=shop-db.example;Use Procedure for Prepare=1;Auto Translate=True;Packet Size=4096;Workstation ID=shop-db.example;Use Encryption for Data=False;Tag with column collation when possible=False;User ID=sa;Password=<password>;"
+        m_cnnString = "Data Source=" & glbServer & ";Initial Catalog=" & glbDatabase & ";User ID=sa;Password=<password>;"
         'SQL文を取得
         sqlString = SQLtext
         ''生成
-        m_cnn = New System.Data.OleDb.OleDbConnection(m_cnnString)
-        Dim m_cmd As System.Data.OleDb.OleDbCommand
-        m_cmd = New System.Data.OleDb.OleDbCommand(sqlString, m_cnn)
+        m_cnn = New System.Data.SqlClient.SqlConnection(m_cnnString)
+        Dim m_cmd As System.Data.SqlClient.SqlCommand
+        m_cmd = New System.Data.SqlClient.SqlCommand(sqlString, m_cnn)
         ''接続
         If m_cnn.State = ConnectionState.Closed Then
             m_cnn.Open()

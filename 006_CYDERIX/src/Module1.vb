@@ -5,7 +5,7 @@ Imports System.IO.StreamReader
 ''' <summary>
 ''' Shared connections, commands, readers and settings used across the forms.
 ''' </summary>
-Module Module1
+Public Module Module1
     Public glbServer As String = "(local)"
     Public glbDatabase As String = "velrero"
 
