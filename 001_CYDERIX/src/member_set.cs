@@ -422,7 +422,7 @@ namespace CYDERIX
 			this.Date2.Value = null;
 			this.Mask1.Anchor = AnchorStyles.None;
 			this.Mask1.Font = new Font("ＭＳ ゴシック", 11.25f, FontStyle.Regular, GraphicsUnit.Point, 128);
-			this.Mask1.Format = new MaskFormat("〒 \\D{3}-\\D{4}", "", "");
+			this.Mask1.Format = new GrapeCity.Win.Input.MaskFormat("〒 \\D{3}-\\D{4}", "", "");
 			this.Mask1.ImeMode = ImeMode.Disable;
 			this.Mask1.Location = new Point(192, 302);
 			this.Mask1.Name = "Mask1";

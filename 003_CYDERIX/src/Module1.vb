@@ -29,7 +29,7 @@ Public Module Module1
     Public sendmail As Integer
     Public sendfrom As String
     Public sendsubject1, sendsubject2 As String
-    Public body_color As Integer
+    Public body_color As Double
     Public max_body_color As Integer
 
     Public sendbody1(200), sendbody2(200) As String
@@ -95,6 +95,7 @@ Public Module Module1
     End Sub
     Public x_mise As String
     Public K_num As String
+    Public K_CODE As String             '会員コード (member_set が登録・削除・印刷に使う)
     Public mail_ch As Integer
     ''' <summary>
     ''' Returns True only when every character lies between "0" and "9", stopping at the first one
@@ -144,4 +145,34 @@ Public Module Module1
     Public cb1(100) As CheckBox
     Public seltit(100) As String
 
+    ''' <summary>
+    ''' Sends one mail from sendfrom through smtp_s with the TKMP client: subject, and body lines 1
+    ''' to count, with $1 replaced by code and $2 by name; the body line at point (0 for none)
+    ''' becomes pointmsg. attach is the JPEG to attach, or "". The client's lines go to sent and
+    ''' received; a failure is appended to mailerror.log.
+    ''' </summary>
+    Public Sub send_mail(ByVal mailto As String, ByVal subject As String, ByVal body() As String, ByVal count As Integer, _
+                         ByVal code As String, ByVal name As String, ByVal point As Integer, ByVal pointmsg As String, _
+                         ByVal attach As String, ByVal sent As TKMP.Net.MessageEventHandler, ByVal received As TKMP.Net.MessageEventHandler)
+        Dim text As String = ""
+        For i As Integer = 1 To count
+            If i = point Then
+                text = text & pointmsg & vbCrLf
+            Else
+                text = text & body(i) & vbCrLf
+            End If
+        Next
+        Try
+            Dim smtp As New TKMP.Net.SmtpClient(smtp_s)
+            AddHandler smtp.MessageSend, sent
+            AddHandler smtp.MessageReceive, received
+            smtp.Send(sendfrom, mailto, Replace(Replace(subject, "$1", code), "$2", name), _
+                      Replace(Replace(text, "$1", code), "$2", name), attach)
+        Catch ex As Exception
+            Dim n As Integer = FreeFile()
+            FileOpen(n, "mailerror.log", OpenMode.Append)
+            PrintLine(n, Now & " " & mailto & " " & ex.Message)
+            FileClose(n)
+        End Try
+    End Sub
 End Module
