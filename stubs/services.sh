@@ -1,7 +1,8 @@
 #!/usr/bin/env bash
 # Starts what the programs and tests need when it is not running: PostgreSQL (Debian's cluster),
 # the velrero database (db/velrero.sql, applied through the SQL Server stand-in's translation)
-# and the SQL Server stand-in on 127.0.0.1:1433 (stubs/sqlserver, built by build.sh).
+# the SQL Server stand-in on 127.0.0.1:1433 (stubs/sqlserver, built by build.sh) and an SMTP sink
+# on 127.0.0.1:25 (Python's smtpd DebuggingServer, which prints each mail to dist/logs/smtp.log).
 set -euo pipefail
 top=$(cd "$(dirname "$0")/.." && pwd)
 logs=$top/dist/logs
@@ -23,4 +24,9 @@ dotnet "$top/dist/stubs/sqlserver/sqlserver.dll" --setup "$top/db/velrero.sql"
 if ! listening "${TDS_PORT:-1433}"; then
   nohup dotnet "$top/dist/stubs/sqlserver/sqlserver.dll" >> "$logs/sqlserver.log" 2>&1 &
   for _ in $(seq 30); do listening "${TDS_PORT:-1433}" && break; sleep 0.5; done
+fi
+
+if ! listening 25; then
+  nohup /usr/bin/python3 -u -m smtpd -n -c DebuggingServer 127.0.0.1:25 >> "$logs/smtp.log" 2>&1 &
+  for _ in $(seq 20); do listening 25 && break; sleep 0.5; done
 fi

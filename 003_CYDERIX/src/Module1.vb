@@ -32,8 +32,9 @@ Public Module Module1
     Public body_color As Double
     Public max_body_color As Integer
 
-    Public sendbody1(200), sendbody2(200) As String
-    Public bodycount1, bodycount2, bodypoint As Integer
+    Public sendsubject As String
+    Public sendbody1(200), sendbody2(200), sendbody(200) As String
+    Public bodycount1, bodycount2, bodycount, bodypoint As Integer
     Public shop_name As String
     Public pop_s, smtp_s, u_id, u_pass As String
     Public Hatuban As String

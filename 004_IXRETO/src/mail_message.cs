@@ -4,6 +4,7 @@ using System.Drawing;
 using System.Windows.Forms;
 
 using TKMP.Net;
+using CYDERIX;
 
 using System.IO;
 using System.Web;

@@ -135,12 +135,19 @@ namespace Members.Tests
 			using (var sink = new SmtpSink())
 			{
 				Db.Exec("UPDATE システム set SMTP = @p0", sink.Address);
-				using (var answer = new MsgBoxAnswer(DialogResult.Yes, DialogResult.OK))
-				using (member_set form = Open("SHOP " + code, answer))
+				try
 				{
-					Get<TextBox>(form, "TextBox2").Text = "hanako@example.jp";
-					Handler.Call(form, "Button2_Click");
-					Assert.Equal(new[] { "会員カードを再発行しますか？", "更新しました" }, answer.Texts);
+					using (var answer = new MsgBoxAnswer(DialogResult.Yes, DialogResult.OK))
+					using (member_set form = Open("SHOP " + code, answer))
+					{
+						Get<TextBox>(form, "TextBox2").Text = "hanako@example.jp";
+						Handler.Call(form, "Button2_Click");
+						Assert.Equal(new[] { "会員カードを再発行しますか？", "更新しました" }, answer.Texts);
+					}
+				}
+				finally
+				{
+					Db.Exec("UPDATE システム set SMTP = 'localhost'");
 				}
 				Assert.True(File.Exists("gousei.jpg"));
 				string mail = sink.Messages.Single();

@@ -1,0 +1,112 @@
+using System;
+using System.IO;
+using System.Linq;
+using System.Windows.Forms;
+using Helpers;
+using IXRETO;
+using Xunit;
+
+namespace Mailor.Tests
+{
+	public class MailMessageTests
+	{
+		/// <summary>The mailer's bin folder with the data folders beside it, as dist/ lays them out.</summary>
+		private static string Layout()
+		{
+			string top = Handler.WorkDir("mailor");
+			string dist = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "dist");
+			foreach (string program in new[] { "VELRERO_SHOPPERS_member_input", "VELRERO_SHOPPERS_Pointset", "PELTEBEX", "SHOPPERS_MAILOR" })
+			{
+				string bin = Path.Combine(top, program, "bin");
+				Directory.CreateDirectory(bin);
+				foreach (string file in Directory.GetFiles(Path.Combine(dist, program, "bin")))
+					if (file.EndsWith(".txt") || file.EndsWith(".bmp"))
+						File.Copy(file, Path.Combine(bin, Path.GetFileName(file)));
+			}
+			Environment.CurrentDirectory = Path.Combine(top, "SHOPPERS_MAILOR", "bin");
+			return top;
+		}
+
+		private static string Shop => ((string)Db.Rows("SELECT ADDRESS from システム").First()[0]).Trim();
+
+		[Fact]
+		public void The_load_shows_the_markers_and_Button6_saves_the_templates_back()
+		{
+			string top = Layout();
+			using (var answer = new MsgBoxAnswer())
+			using (var form = new mail_message())
+			{
+				form.Show();
+				string body1 = Handler.Get<RichTextBox>(form, "RichTextBox1").Text;
+				Assert.Contains("［顧客番号］", body1);
+				Assert.Contains("［顧客氏名］", body1);
+				Assert.DoesNotContain("$1", body1);
+				Assert.Contains("［顧客番号］", Handler.Get<RichTextBox>(form, "RichTextBox2").Text);
+				Assert.Contains("［ポイントメッセージ］", Handler.Get<RichTextBox>(form, "RichTextBox3").Text);
+				Assert.Equal("会員登録ありがとうございます", Handler.Get<TextBox>(form, "TextBox1").Text);
+
+				Handler.Get<TextBox>(form, "TextBox1").Text = "新しい件名";
+				Handler.Call(form, "Button6_Click");
+				Assert.Equal(new[] { "登録しました" }, answer.Texts);
+			}
+			string bin = Path.Combine(top, "VELRERO_SHOPPERS_member_input", "bin");
+			Assert.Equal("新しい件名", File.ReadAllText(Path.Combine(bin, "MailSubject_touroku.txt")).Trim());
+			string saved = File.ReadAllText(Path.Combine(bin, "mailbody_touroku.txt"));
+			Assert.Contains("$1", saved);
+			Assert.Contains("$2", saved);
+			Assert.Contains("!!point", File.ReadAllText(Path.Combine(top, "VELRERO_SHOPPERS_Pointset", "bin", "mailbody.txt")));
+		}
+
+		[Fact]
+		public void Button2_mails_the_registration_test_mail_with_the_card_to_the_shop()
+		{
+			Layout();
+			using (var sink = new SmtpSink())
+			{
+				Db.Exec("UPDATE システム set SMTP = @p0", sink.Address);
+				try
+				{
+					using (var answer = new MsgBoxAnswer())
+					using (var form = new mail_message())
+					{
+						form.Show();
+						Handler.Call(form, "Button2_Click");
+						Assert.Empty(answer.Texts);
+					}
+				}
+				finally
+				{
+					Db.Exec("UPDATE システム set SMTP = 'localhost'");
+				}
+				string mail = sink.Messages.Single();
+				Assert.Contains("To: <" + Shop + ">", mail);
+				Assert.Contains("test001", mail);
+				Assert.Contains("filename=\"gousei.jpg\"", mail);
+				Assert.True(File.Exists("gousei.jpg"));
+				Assert.Contains("RCPT TO:<" + Shop + ">", File.ReadAllText("mail_mess.txt"));
+			}
+		}
+
+		[Fact]
+		public void With_no_SMTP_server_the_failure_is_logged_and_reported()
+		{
+			Layout();
+			Db.Exec("UPDATE システム set SMTP = '127.0.0.1:1'");
+			try
+			{
+				using (var answer = new MsgBoxAnswer())
+				using (var form = new mail_message())
+				{
+					form.Show();
+					Handler.Call(form, "Button4_Click");
+					Assert.StartsWith("メール送信でエラーが発生しています。", answer.Texts.Single());
+				}
+			}
+			finally
+			{
+				Db.Exec("UPDATE システム set SMTP = 'localhost'");
+			}
+			Assert.Contains(Shop, File.ReadAllText("mailerror.log"));
+		}
+	}
+}
