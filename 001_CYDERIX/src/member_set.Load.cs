@@ -70,7 +70,8 @@ namespace CYDERIX
 				Module1.SQLCmd.CommandText = "SELECT max(管理番号) from 会員情報";
 				object last = Module1.SQLCmd.ExecuteScalar();
 				string id = Strings.Right("0000000000" + Conversions.ToString(Conversion.Val(Information.IsDBNull(last) ? "0" : Conversions.ToString(last)) + 1.0), 10);
-				Module1.SQLCmd.CommandText = "INSERT into 会員情報 (管理番号, 会員コード, 入会日, 削除フラグ) values (@id, @code, @joined, 0)";
+				// Blank fields, no visit yet (1900 is the loader's "never"), no points, not deleted.
+				Module1.SQLCmd.CommandText = "INSERT into 会員情報 values (@id, @code, '', '', 0, '1900/01/01', @joined, '', '', '', '', '', '', '', 0, '1900/01/01', 0, 0, @joined)";
 				Module1.SQLCmd.Parameters.Clear();
 				Module1.SQLCmd.Parameters.AddWithValue("@id", id);
 				Module1.SQLCmd.Parameters.AddWithValue("@code", Module1.K_CODE);

@@ -8,6 +8,7 @@ using System.Data.SqlTypes;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using FENNOVO;
+using SymeDor;
 
 namespace FENNOVO
 {

@@ -78,7 +78,7 @@ namespace Members.Tests
 				Handler.Call(form, "Button2_Click");
 				Assert.Equal(new[] { "氏名は１０文字以内にお願いします" }, answer.Texts);
 			}
-			Assert.True(Db.Rows("SELECT 会員氏名 from 会員情報 where 会員コード = @p0", code).Single()[0] is DBNull);
+			Assert.Equal("", ((string)Db.Rows("SELECT 会員氏名 from 会員情報 where 会員コード = @p0", code).Single()[0]).Trim());
 		}
 
 		[Fact]
