@@ -29,6 +29,9 @@ bitmaps VELRERO_SHOPPERS_search top kensaku backgrand b030 b031 b090 b091 m106 m
 bitmaps SHOPPERS_MAILOR b010 b011 b090 b091 b150 b151
 [ -d examples/select_report/bin ] && blank_bmp examples/select_report/bin/top.bmp
 
+# The menu starts the programs by file name, which Mono runs only when the file is executable.
+chmod +x dist/*/bin/*.exe
+
 for bin in meldeno SHOPPERS_DATBASE_CHACK SHOPPERS_BACKUP_RECOVERY SHOPPERS_MAILOR; do
   if [ -d "dist/$bin/bin" ]; then mkdir -p "dist/$bin/bin/c:"; fi
 done
