@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using System.Windows.Forms;
@@ -9,9 +10,31 @@ using Xunit;
 
 namespace Menu.Tests
 {
-	public class MenuTests
+	public class MenuTests : IDisposable
 	{
 		private const string Entry = "shoppers\\entry\\velrero";
+
+		// The user's trial as it was before the test (null: no key), put back by Dispose, which
+		// xunit calls after each test, failed or not.
+		private readonly bool hadShoppers;
+		private readonly Dictionary<string, object> saved;
+
+		public MenuTests()
+		{
+			using (RegistryKey shoppers = Registry.CurrentUser.OpenSubKey("shoppers"))
+				hadShoppers = shoppers != null;
+			using (RegistryKey key = Registry.CurrentUser.OpenSubKey(Entry))
+				saved = key?.GetValueNames().ToDictionary(name => name, name => key.GetValue(name));
+		}
+
+		public void Dispose()
+		{
+			Registry.CurrentUser.DeleteSubKeyTree(hadShoppers ? Entry : "shoppers", false);
+			if (saved == null) return;
+			using (RegistryKey key = Registry.CurrentUser.CreateSubKey(Entry))
+				foreach (KeyValuePair<string, object> value in saved)
+					key.SetValue(value.Key, value.Value);
+		}
 
 		/// <summary>The menu's bin folder (with its bitmaps, unless a save dialog will browse it:
 		/// Mono's file dialog can hang making their thumbnails), and the member input's
@@ -32,7 +55,7 @@ namespace Menu.Tests
 
 		private static void Trial(string start, string endt)
 		{
-			Registry.CurrentUser.DeleteSubKeyTree("shoppers", false);
+			Registry.CurrentUser.DeleteSubKeyTree(Entry, false);
 			if (start == null) return;
 			using (RegistryKey key = Registry.CurrentUser.CreateSubKey(Entry))
 			{
