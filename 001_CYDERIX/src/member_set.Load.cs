@@ -48,6 +48,7 @@ namespace CYDERIX
 				Module1.u_pass = Strings.Trim(Module1.SQLRead.GetString(9));
 			}
 			Module1.clsRead();
+			Module1.qr_ray = 2;
 
 			string card = Strings.Trim(Interaction.InputBox("会員カードを読み取るか、会員コードを入力してください", this.Text, "", -1, -1));
 			if (Operators.CompareString(card, "", false) == 0)

@@ -94,7 +94,7 @@ Public Class picmarg
             YCtl = 39
         Else
             Dim imgf1 As New System.IO.FileStream("..\..\VELRERO_SHOPPERS_member_input\bin\logo.bmp", System.IO.FileMode.Open)
-            PictureBox3.Image = Image.FromStream(imgf1)
+            PictureBox3.Image = New Bitmap(Image.FromStream(imgf1))
             YCtl = W_t + 24 + 24 + 15
 
             y_r = 0

@@ -10,7 +10,8 @@ Public Class CardTests
         If logoColor.HasValue Then
             Dim logoDir = Path.Combine(top, "VELRERO_SHOPPERS_member_input", "bin")
             Directory.CreateDirectory(logoDir)
-            Using logo As New Bitmap(60, 30), g = Graphics.FromImage(logo)
+            ' An ordinary 24-bit BMP, as a shop's logo usually is.
+            Using logo As New Bitmap(60, 30, PixelFormat.Format24bppRgb), g = Graphics.FromImage(logo)
                 g.Clear(logoColor.Value)
                 logo.Save(Path.Combine(logoDir, "logo.bmp"), ImageFormat.Bmp)
             End Using

@@ -1,4 +1,5 @@
 using System;
+using System.Drawing;
 using System.IO;
 using System.Linq;
 using System.Windows.Forms;
@@ -149,7 +150,15 @@ namespace Members.Tests
 				{
 					Db.Exec("UPDATE システム set SMTP = 'localhost'");
 				}
-				Assert.True(File.Exists("gousei.jpg"));
+				// The card holds the QR code's dark modules (29 of 5 px) where qr_ray 2 puts it: centred, 24 px down.
+				using (var card = new Bitmap(new MemoryStream(File.ReadAllBytes("gousei.jpg"))))
+				{
+					int dark = 0;
+					for (int y = 24; y < 169; y++)
+						for (int x = 48; x < 193; x++)
+							if (card.GetPixel(x, y).GetBrightness() < 0.3f) dark++;
+					Assert.InRange(dark, 3000, 17000);
+				}
 				string mail = sink.Messages.Single();
 				Assert.Contains("To: <hanako@example.jp>", mail);
 				Assert.Contains("Subject: =?ISO-2022-JP?B?", mail);
