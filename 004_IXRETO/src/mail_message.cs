@@ -242,7 +242,7 @@ namespace IXRETO
 
 				this.RichTextBox1.Text = this.RichTextBox1.Text.Replace("［顧客番号］", "$1");
 				this.RichTextBox1.Text = this.RichTextBox1.Text.Replace("［顧客氏名］", "$2");
-				this.RichTextBox1.SaveFile("test2.txt", RichTextBoxStreamType.PlainText);
+				File.WriteAllBytes("test2.txt", System.Text.Encoding.Default.GetBytes(this.RichTextBox1.Text));
 				FileSystem.FileClose();
 
 				// メールサブジェクト時
@@ -338,7 +338,7 @@ namespace IXRETO
 
 				RichTextBox2.Text = RichTextBox2.Text.Replace("［顧客番号］", "$1");
 				RichTextBox2.Text = RichTextBox2.Text.Replace("［顧客氏名］", "$2");
-				RichTextBox2.SaveFile("test2.txt", RichTextBoxStreamType.PlainText);
+				File.WriteAllBytes("test2.txt", System.Text.Encoding.Default.GetBytes(RichTextBox2.Text));
 				FileSystem.FileClose();
 
 				// メールサブジェクト時
@@ -395,7 +395,7 @@ namespace IXRETO
 			FileSystem.FileClose();
 
 			RichTextBox3.Text = RichTextBox3.Text.Replace("［ポイントメッセージ］", "!!point");
-			RichTextBox3.SaveFile("test2.txt", RichTextBoxStreamType.PlainText);
+			File.WriteAllBytes("test2.txt", System.Text.Encoding.Default.GetBytes(RichTextBox3.Text));
 			FileSystem.FileClose();
 
 			// メールサブジェクト時
@@ -449,7 +449,7 @@ namespace IXRETO
 
 				withBlock.RichTextBox1.Text = withBlock.RichTextBox1.Text.Replace("［顧客番号］", "$1");
 				withBlock.RichTextBox1.Text = withBlock.RichTextBox1.Text.Replace("［顧客氏名］", "$2");
-				withBlock.RichTextBox1.SaveFile("..\\..\\VELRERO_SHOPPERS_member_input\\bin\\MailBody_touroku.txt", RichTextBoxStreamType.PlainText);
+				File.WriteAllBytes("..\\..\\VELRERO_SHOPPERS_member_input\\bin\\MailBody_touroku.txt", System.Text.Encoding.Default.GetBytes(withBlock.RichTextBox1.Text));
 			}
 
 
@@ -473,7 +473,7 @@ namespace IXRETO
 			{ var withBlock2 = RichTextBox2;
 				withBlock2.Text = withBlock2.Text.Replace("［顧客番号］", "$1");
 				withBlock2.Text = withBlock2.Text.Replace("［顧客氏名］", "$2");
-				withBlock2.SaveFile("..\\..\\VELRERO_SHOPPERS_member_input\\bin\\MailBody_saitouroku.txt", RichTextBoxStreamType.PlainText);
+				File.WriteAllBytes("..\\..\\VELRERO_SHOPPERS_member_input\\bin\\MailBody_saitouroku.txt", System.Text.Encoding.Default.GetBytes(withBlock2.Text));
 			}
 
 
@@ -496,7 +496,7 @@ namespace IXRETO
 			FileSystem.FileClose();
 
 			RichTextBox3.Text = RichTextBox3.Text.Replace("［ポイントメッセージ］", "!!point");
-			RichTextBox3.SaveFile("..\\..\\VELRERO_SHOPPERS_Pointset\\bin\\mailbody.txt", RichTextBoxStreamType.PlainText);
+			File.WriteAllBytes("..\\..\\VELRERO_SHOPPERS_Pointset\\bin\\mailbody.txt", System.Text.Encoding.Default.GetBytes(RichTextBox3.Text));
 
 			RichTextBox3.Text = RichTextBox3.Text.Replace("!!point", "［ポイントメッセージ］");
 

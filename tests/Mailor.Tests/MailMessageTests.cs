@@ -1,6 +1,7 @@
 using System;
 using System.IO;
 using System.Linq;
+using System.Text;
 using System.Windows.Forms;
 using Helpers;
 using IXRETO;
@@ -29,10 +30,15 @@ namespace Mailor.Tests
 
 		private static string Shop => ((string)Db.Rows("SELECT ADDRESS from システム").First()[0]).Trim();
 
+		private const string NewLine = "ご来店の際は会員カードをお持ちください。ポイントは次回のお買い物から一ポイント単位でご利用いただけます。";
+
+		private static string[] Lines(string text) => text.Split(new[] { '\r', '\n' }, StringSplitOptions.RemoveEmptyEntries);
+
 		[Fact]
 		public void The_load_shows_the_markers_and_Button6_saves_the_templates_back()
 		{
 			string top = Layout();
+			string[] edited;
 			using (var answer = new MsgBoxAnswer())
 			using (var form = new mail_message())
 			{
@@ -46,21 +52,30 @@ namespace Mailor.Tests
 				Assert.Equal("会員登録ありがとうございます", Handler.Get<TextBox>(form, "TextBox1").Text);
 
 				Handler.Get<TextBox>(form, "TextBox1").Text = "新しい件名";
+				// A line longer than the box is wide: it is saved as one line, not as displayed.
+				Handler.Get<RichTextBox>(form, "RichTextBox1").Text += NewLine;
+				edited = Lines(Handler.Get<RichTextBox>(form, "RichTextBox1").Text);
 				Handler.Call(form, "Button6_Click");
 				Assert.Equal(new[] { "登録しました" }, answer.Texts);
 			}
 			string bin = Path.Combine(top, "VELRERO_SHOPPERS_member_input", "bin");
 			Assert.Equal("新しい件名", File.ReadAllText(Path.Combine(bin, "MailSubject_touroku.txt")).Trim());
-			string saved = File.ReadAllText(Path.Combine(bin, "mailbody_touroku.txt"));
+			string saved = File.ReadAllText(Path.Combine(bin, "MailBody_touroku.txt"));
 			Assert.Contains("$1", saved);
 			Assert.Contains("$2", saved);
+			using (var answer = new MsgBoxAnswer())
+			using (var form = new mail_message())
+			{
+				form.Show();
+				Assert.Equal(edited, Lines(Handler.Get<RichTextBox>(form, "RichTextBox1").Text));
+			}
 			Assert.Contains("!!point", File.ReadAllText(Path.Combine(top, "VELRERO_SHOPPERS_Pointset", "bin", "mailbody.txt")));
 		}
 
 		[Fact]
 		public void Button2_mails_the_registration_test_mail_with_the_card_to_the_shop()
 		{
-			Layout();
+			string top = Layout();
 			using (var sink = new SmtpSink())
 			{
 				Db.Exec("UPDATE システム set SMTP = @p0", sink.Address);
@@ -81,6 +96,10 @@ namespace Mailor.Tests
 				string mail = sink.Messages.Single();
 				Assert.Contains("To: <" + Shop + ">", mail);
 				Assert.Contains("test001", mail);
+				// The body: the registration template's Japanese lines, with the test member in place of the markers.
+				string body = Encoding.GetEncoding("iso-2022-jp").GetString(Encoding.ASCII.GetBytes(mail));
+				foreach (string line in File.ReadAllLines(Path.Combine(top, "VELRERO_SHOPPERS_member_input", "bin", "MailBody_touroku.txt")))
+					Assert.Contains("\r\n" + line.Replace("$1", "test001").Replace("$2", "test") + "\r\n", body);
 				Assert.Contains("filename=\"gousei.jpg\"", mail);
 				Assert.True(File.Exists("gousei.jpg"));
 				Assert.Contains("RCPT TO:<" + Shop + ">", File.ReadAllText("mail_mess.txt"));
