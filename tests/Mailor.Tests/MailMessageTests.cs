@@ -30,7 +30,7 @@ namespace Mailor.Tests
 
 		private static string Shop => ((string)Db.Rows("SELECT ADDRESS from システム").First()[0]).Trim();
 
-		private const string NewLine = "ご来店の際は会員カードをお持ちください。ポイントは次回のお買い物から一ポイント単位でご利用いただけます。";
+		private const string AddedLine = "ご来店の際は会員カードをお持ちください。ポイントは次回のお買い物から一ポイント単位でご利用いただけます。";
 
 		private static string[] Lines(string text) => text.Split(new[] { '\r', '\n' }, StringSplitOptions.RemoveEmptyEntries);
 
@@ -53,7 +53,7 @@ namespace Mailor.Tests
 
 				Handler.Get<TextBox>(form, "TextBox1").Text = "新しい件名";
 				// A line longer than the box is wide: it is saved as one line, not as displayed.
-				Handler.Get<RichTextBox>(form, "RichTextBox1").Text += NewLine;
+				Handler.Get<RichTextBox>(form, "RichTextBox1").Text += AddedLine;
 				edited = Lines(Handler.Get<RichTextBox>(form, "RichTextBox1").Text);
 				Handler.Call(form, "Button6_Click");
 				Assert.Equal(new[] { "登録しました" }, answer.Texts);
