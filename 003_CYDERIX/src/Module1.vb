@@ -51,12 +51,13 @@ Public Module Module1
     Public SQLRead2 As SqlDataReader
     ''' <summary>
     ''' Opens a new connection each call and replaces SQLCon and SQLCmd. Pair each call with clsRead
-    ''' or clsCon, which close it and set it back to Nothing.
+    ''' or clsCon, which close it and set it back to Nothing. The login is the program's DbLogin
+    ''' setting (its .exe.config).
     ''' </summary>
     Public Sub setCon()
         SQLCon = New SqlConnection("Data Source=" & glbServer & _
                                    ";Initial Catalog=" & glbDatabase & _
-                                   ";User ID=sa;Password=<db-password>;")
+                                   ";" & System.Configuration.ConfigurationManager.AppSettings("DbLogin"))
         SQLCon.Open()
         SQLCmd = SQLCon.CreateCommand()
     End Sub
@@ -75,12 +76,13 @@ Public Module Module1
         SQLCon = Nothing
     End Sub
     ''' <summary>
-    ''' A second connection, so a reader open on SQLCon can stay open while SQLCmd2 runs.
+    ''' A second connection, so a reader open on SQLCon can stay open while SQLCmd2 runs. Its
+    ''' login is the program's DbLogin2 setting.
     ''' </summary>
     Public Sub setCon2()
         SQLCon2 = New SqlConnection("Data Source=" & glbServer & _
                                    ";Initial Catalog=" & glbDatabase & _
-                                   ";User ID=sa;Password=<db-password-2>;")
+                                   ";" & System.Configuration.ConfigurationManager.AppSettings("DbLogin2"))
         SQLCon2.Open()
         SQLCmd2 = SQLCon2.CreateCommand()
     End Sub

@@ -56,7 +56,7 @@ Public Class picmarg
         Dim Sreturn As String
         Dim YCtl As Integer
         Dim imgfs As New System.IO.FileStream("outpics.jpg", System.IO.FileMode.Open)
-        PictureBox2.Image = Image.FromStream(imgfs)
+        PictureBox2.Image = New Bitmap(Image.FromStream(imgfs))
         y_r = 0
         x_r = 0
         W_t = PictureBox2.Image.Height
@@ -155,6 +155,7 @@ Public Class picmarg
         Application.DoEvents()
         Dim myreturnbitmap As Bitmap = CaptureActiveWindow()
         myreturnbitmap.Save("gousei.bmp")
+        myreturnbitmap.Dispose()
         PictureBox1.Height = 360
         PictureBox1.Width = 240
         Application.DoEvents()
@@ -181,6 +182,8 @@ Public Class picmarg
         PictureBox2.Dispose()
         PictureBox3.Dispose()
         DRAW.Dispose()
+        drawfont.Dispose()
+        myBrush.Dispose()
         myreturnbitmap.Dispose()
         Me.Close()
     End Sub
