@@ -71,7 +71,7 @@ Public Class ActiveReport3
     ''' stay in fields for FetchData to read.
     ''' </summary>
     Private Sub ActiveReport3_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart
-        m_cnnString = "Data Source=" & glbServer & ";Initial Catalog=" & glbDatabase & ";User ID=sa;Password=<password>;"
+        m_cnnString = "Data Source=" & glbServer & ";Initial Catalog=" & glbDatabase & ";" & System.Configuration.ConfigurationManager.AppSettings("DbLogin")
         'SQL文を取得
         sqlString = SQLtext
         ''生成
@@ -98,10 +98,12 @@ Public Class ActiveReport3
 
     Private Sub ActiveReport3_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
         Try
-            ' The result of Read is not checked. Once the rows run out, reading a column throws
-            ' and the Catch ends the report. Any other error, such as a renamed column, also ends
-            ' it without a message.
-            m_reader.Read()
+            ' Once the rows run out, Read returns False and the report ends. Any other error, such
+            ' as a renamed column, is shown and ends it too.
+            If m_reader.Read() = False Then
+                eArgs.EOF = True
+                Exit Try
+            End If
             Me.Fields("会員コード").Value = m_reader("会員コード")
             Me.Fields("会員氏名").Value = m_reader("会員氏名")
             Me.Fields("郵便番号").Value = m_reader("郵便番号")
@@ -109,8 +111,14 @@ Public Class ActiveReport3
             Me.Fields("住所２").Value = m_reader("住所２")
             eArgs.EOF = False
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             eArgs.EOF = True
         End Try
+        ' The report has ended: the reader and connection that ReportStart opened are closed.
+        If eArgs.EOF Then
+            m_reader.Close()
+            m_cnn.Close()
+        End If
     End Sub
 
 End Class

@@ -65,9 +65,10 @@ Public Module Module1
 
     '-------------------------------------------------------------------------------------------------
     Public Sub setCon()
-        ' Each call builds a new SQLCon and SQLCmd from glbServer and glbDatabase. Pair it with
-        ' clsCon, or with clsRead if a reader was opened.
-        SQLCon = New SqlConnection("Data Source=" & glbServer & ";Initial Catalog=" & glbDatabase & ";User ID=sa;Password=<password>;")
+        ' Each call builds a new SQLCon and SQLCmd from glbServer, glbDatabase and the program's
+        ' DbLogin setting (its .exe.config). Pair it with clsCon, or with clsRead if a reader was
+        ' opened.
+        SQLCon = New SqlConnection("Data Source=" & glbServer & ";Initial Catalog=" & glbDatabase & ";" & System.Configuration.ConfigurationManager.AppSettings("DbLogin"))
         SQLCon.Open()
         SQLCmd = SQLCon.CreateCommand
     End Sub
@@ -90,7 +91,7 @@ Public Module Module1
     Public Sub setCon2()
         ' A second connection lets a query run while a reader stays open on SQLCon. SqlClient
         ' allows only one open reader per connection here.
-        SQLCon2 = New SqlConnection("Data Source=" & glbServer & ";Initial Catalog=" & glbDatabase & ";User ID=sa;Password=<password>;")
+        SQLCon2 = New SqlConnection("Data Source=" & glbServer & ";Initial Catalog=" & glbDatabase & ";" & System.Configuration.ConfigurationManager.AppSettings("DbLogin"))
         SQLCon2.Open()
         SQLCmd2 = SQLCon2.CreateCommand
     End Sub

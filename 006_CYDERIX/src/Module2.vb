@@ -22,12 +22,12 @@ Module Module2
     Public Const WM_HOTKEY = &H312
     Public Const VK_F1 = &H70
 
-    Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Long
-    Declare Function PostMessage Lib "user32" Alias "PostMessageA" (ByVal hwnd As Long, ByVal wMsg As Long, ByVal wParam As Long, ByVal lParam As Long) As Long
+    Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
+    Declare Function PostMessage Lib "user32" Alias "PostMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As Integer
     Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As Integer, ByVal lpszOp As String, ByVal lpszFile As String, ByVal lpszParams As String, ByVal LpszDir As String, ByVal FsShowCmd As Long) As Integer
     'デバッグ用
-    Declare Function GetClassNameA Lib "user32" Alias "GetClassNameA" (ByVal hwd As Long, ByVal clnm As String, ByVal sz As Long) As Long
-    Declare Function GetClassNameW Lib "user32" Alias "GetClassNameW" (ByVal hwd As Long, ByVal clnm As String, ByVal sz As Long) As Long
+    Declare Function GetClassNameA Lib "user32" Alias "GetClassNameA" (ByVal hwd As IntPtr, ByVal clnm As String, ByVal sz As Integer) As Integer
+    Declare Function GetClassNameW Lib "user32" Alias "GetClassNameW" (ByVal hwd As IntPtr, ByVal clnm As String, ByVal sz As Integer) As Integer
     'デバッグ用
     Declare Auto Function SendMessage Lib "user32.dll" Alias "SendMessageA" (ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     ''' <summary>
@@ -35,15 +35,15 @@ Module Module2
     ''' it. Passing Nothing for either one matches any value.
     ''' </summary>
     Function gFunc_AppQuit(ByVal ClassName As String, Optional ByVal WindowName As String = Nothing) As Integer
-        Dim hdl As Long
+        Dim hdl As IntPtr
 
         '対象のアプリケーションのウィンドウハンドルを取得する
         hdl = FindWindow(ClassName, WindowName)
 
         ' If no window matches, the user sees a message box and the function returns 1.
-        If hdl <> 0 Then
+        If hdl <> IntPtr.Zero Then
             '対象のアプリケーションが存在する場合は、終了メッセージを送る
-            PostMessage(hdl, WM_CLOSE, 0, 0)
+            PostMessage(hdl, WM_CLOSE, IntPtr.Zero, IntPtr.Zero)
 
             ' 0 only means WM_CLOSE was posted. PostMessage does not wait, and the target window
             ' may still be open or may refuse to close.
@@ -62,7 +62,7 @@ Module Module2
     'デバッグ用
     Public handle1 As Integer
     Public qrime_up As Integer
-    Declare Function SetForegroundWindow Lib "user32" Alias "SetForegroundWindow" (ByVal hWnd As Long) As Long
+    Declare Function SetForegroundWindow Lib "user32" Alias "SetForegroundWindow" (ByVal hWnd As IntPtr) As Integer
     Declare Function GlobalFindAtom Lib "kernel32.dll" Alias "GlobalFindAtomA" (ByVal lpString As String) As Short
     Declare Function GetForegroundWindow Lib "USER32" () As Integer
     'The SetForegroundWindow function puts the thread that created the specified 

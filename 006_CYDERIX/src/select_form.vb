@@ -22,10 +22,11 @@ Public Class select_form
             Application.DoEvents()
             While SQLRead.Read() = True
                 '　性別チェック
+                work = Nothing
                 If SQLRead.IsDBNull(17) = False Then
                     work = SQLRead.GetValue(17)
                 End If
-                ' A nonzero gender value in column 17 skips the row.
+                ' A set delete flag in column 17 skips the row; a null flag counts as not deleted.
                 If work <> 0 Then
                     GoTo no_set
                 End If

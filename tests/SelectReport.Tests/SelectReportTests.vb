@@ -1,5 +1,5 @@
 Public Class SelectReportTests
-    Private Shared Sub Member(code As String, name As String, kana As String, zip As String, deleted As Integer)
+    Private Shared Sub Member(code As String, name As String, kana As String, zip As String, deleted As Object)
         Db.Exec("INSERT into 会員情報 values (@p0, @p0, @p1, @p2, 1, '1970/01/02', '2020/03/04', @p3, @p4, @p5, '', '', '', '', 0, '2020/03/04', 0, @p6, '2020/03/04')",
                 code, name, kana, zip, name & "の住所１", name & "の住所２", deleted)
     End Sub
@@ -11,12 +11,15 @@ Public Class SelectReportTests
         Member("SF01", "山田一郎", "てすとやまだ", "100-0001", 0)
         Member("SF02", "山下次郎", "てすとやました", "100-0002", 1)
         Member("SF04", "川田四郎", "てすとかわだ", "100-0004", 0)
+        ' A member with no delete flag, read right after a deleted one.
+        Member("SF06", "山谷六郎", "てすとやまや", "100-0006", 1)
+        Member("SF05", "山代五郎", "てすとやまよ", "100-0005", DBNull.Value)
         CYDERIX.Module1.se_text = "てすとやま"
         Using f As New CYDERIX.select_form()
             f.Show()
             Dim grid = Handler.Get(Of C1.Win.C1FlexGrid.C1FlexGrid)(f, "Grid")
-            Assert.Equal(3, grid.Rows.Count)
-            Assert.Equal({"SF01", "SF03"}, {grid(1, 1), grid(2, 1)})
+            Assert.Equal(4, grid.Rows.Count)
+            Assert.Equal({"SF01", "SF03", "SF05"}, {grid(1, 1), grid(2, 1), grid(3, 1)})
             Assert.Equal("てすとやまもと", grid(2, 3))
             grid.CurrentCell = CType(grid, DataGridView).Rows(1).Cells(1)
             Handler.Call(f, "Grid_DoubleClick")
@@ -39,5 +42,6 @@ Public Class SelectReportTests
         Assert.Equal("〒123-4567", labels(0)(4))
         Assert.Matches("^荒井二郎 *様$", labels(1)(3))
         Assert.Equal("〒765-4321", labels(1)(4))
+        Assert.Equal(ConnectionState.Closed, Handler.Get(Of SqlClient.SqlConnection)(report, "m_cnn").State)
     End Sub
 End Class
