@@ -19,10 +19,11 @@ Public Class Form1
 
         sqlConnection2 = New SqlConnection("Data Source=" + glbServer + _
         ";Initial Catalog=" + glbDatabase + _
-        ";User ID=sa;Password=YOUR_PASSWORD;")
+        ";" + System.Configuration.ConfigurationManager.AppSettings("DbLogin"))
 
         sqlConnection2.Open()
         dscmd = sqlConnection2.CreateCommand()
+        sqlConnection2.Close()
 
         MsgBox("データベースおよびテーブルと接続が成功しました。" & vbCrLf & _
                "ＳＯＮＥＸ　ＳＨＯＰＰＥＲＳのインストールをお続けください。")
