@@ -59,7 +59,7 @@ Public Module Module1
     Public SQLRead2 As SqlDataReader
 
     Public Sub setCon()
-        SQLCon = New SqlClient.SqlConnection("Data Source=" & glbServer & ";Initial Catalog=" & glbDatabase & ";User ID=sa;Password=YOUR_PASSWORD;")
+        SQLCon = New SqlClient.SqlConnection("Data Source=" & glbServer & ";Initial Catalog=" & glbDatabase & ";" & System.Configuration.ConfigurationManager.AppSettings("DbLogin"))
         SQLCon.Open()
         SQLCmd = SQLCon.CreateCommand
     End Sub
@@ -81,7 +81,7 @@ Public Module Module1
     End Sub
 
     Public Sub setCon2()
-        SQLCon2 = New SqlClient.SqlConnection("Data Source=" & glbServer & ";Initial Catalog=" & glbDatabase & ";User ID=sa;Password=YOUR_PASSWORD;")
+        SQLCon2 = New SqlClient.SqlConnection("Data Source=" & glbServer & ";Initial Catalog=" & glbDatabase & ";" & System.Configuration.ConfigurationManager.AppSettings("DbLogin"))
         SQLCon2.Open()
         SQLCmd2 = SQLCon2.CreateCommand
     End Sub

@@ -48,7 +48,7 @@ Module Module1
         'SQL Server
         SQLCon = New SqlClient.SqlConnection("Data Source=" & glbServer & _
                 ";Initial Catalog=" & glbDatabase & _
-                ";User ID=sa;Password=YOUR_PASSWORD;")
+                ";" & System.Configuration.ConfigurationManager.AppSettings("DbLogin"))
 
         SQLCon.Open()
 
@@ -80,7 +80,7 @@ Module Module1
     Sub setCon2()                 'データベース OPEN
         SQLCon2 = New SqlClient.SqlConnection("Data Source=" & glbServer & _
                 ";Initial Catalog=" & glbDatabase & _
-                ";User ID=sa;Password=YOUR_PASSWORD;")
+                ";" & System.Configuration.ConfigurationManager.AppSettings("DbLogin"))
         SQLCon2.Open()
         SQLCmd2 = SQLCon2.CreateCommand()
     End Sub
