@@ -1033,6 +1033,7 @@ namespace CYDERIX
 							Interaction.MsgBox("このデータは、削除されていてます。", MsgBoxStyle.OkOnly, null);
 							this.clearDisplay();
 							Module1.i_del = 1;
+							Module1.clsRead();
 							return result;
 						}
 						// Module1.xkcode receives column 0, which is the same value shown in the
@@ -1788,6 +1789,7 @@ namespace CYDERIX
 			if (!flag)
 			{
 				Image image = Image.FromFile("b091.bmp");
+				this.Button3.BackgroundImage?.Dispose();
 				this.Button3.BackgroundImage = image;
 			}
 		}
@@ -1798,6 +1800,7 @@ namespace CYDERIX
 			if (!flag)
 			{
 				Image image = Image.FromFile("b090.bmp");
+				this.Button3.BackgroundImage?.Dispose();
 				this.Button3.BackgroundImage = image;
 			}
 		}
@@ -1808,6 +1811,7 @@ namespace CYDERIX
 			if (!flag)
 			{
 				Image image = Image.FromFile("b011.bmp");
+				this.Button2.BackgroundImage?.Dispose();
 				this.Button2.BackgroundImage = image;
 			}
 		}
@@ -1818,6 +1822,7 @@ namespace CYDERIX
 			if (!flag)
 			{
 				Image image = Image.FromFile("b010.bmp");
+				this.Button2.BackgroundImage?.Dispose();
 				this.Button2.BackgroundImage = image;
 			}
 		}
@@ -1828,6 +1833,7 @@ namespace CYDERIX
 			if (!flag)
 			{
 				Image image = Image.FromFile("b041.bmp");
+				this.Button1.BackgroundImage?.Dispose();
 				this.Button1.BackgroundImage = image;
 			}
 		}
@@ -1838,6 +1844,7 @@ namespace CYDERIX
 			if (!flag)
 			{
 				Image image = Image.FromFile("b040.bmp");
+				this.Button1.BackgroundImage?.Dispose();
 				this.Button1.BackgroundImage = image;
 			}
 		}
@@ -1848,6 +1855,7 @@ namespace CYDERIX
 			if (!flag)
 			{
 				Image image = Image.FromFile("b031.bmp");
+				this.Button4.BackgroundImage?.Dispose();
 				this.Button4.BackgroundImage = image;
 			}
 		}
@@ -1858,6 +1866,7 @@ namespace CYDERIX
 			if (!flag)
 			{
 				Image image = Image.FromFile("b030.bmp");
+				this.Button4.BackgroundImage?.Dispose();
 				this.Button4.BackgroundImage = image;
 			}
 		}
@@ -1875,11 +1884,13 @@ namespace CYDERIX
 				if (enabled)
 				{
 					Image image = Image.FromFile("b121.bmp");
+					this.btnDel.BackgroundImage?.Dispose();
 					this.btnDel.BackgroundImage = image;
 				}
 				else
 				{
 					Image image2 = Image.FromFile("b123.bmp");
+					this.btnDel.BackgroundImage?.Dispose();
 					this.btnDel.BackgroundImage = image2;
 				}
 			}
@@ -1894,11 +1905,13 @@ namespace CYDERIX
 				if (enabled)
 				{
 					Image image = Image.FromFile("b120.bmp");
+					this.btnDel.BackgroundImage?.Dispose();
 					this.btnDel.BackgroundImage = image;
 				}
 				else
 				{
 					Image image2 = Image.FromFile("b123.bmp");
+					this.btnDel.BackgroundImage?.Dispose();
 					this.btnDel.BackgroundImage = image2;
 				}
 			}
@@ -1929,6 +1942,7 @@ namespace CYDERIX
 			if (!flag)
 			{
 				Image image = Image.FromFile("b041.bmp");
+				this.Button1.BackgroundImage?.Dispose();
 				this.Button1.BackgroundImage = image;
 			}
 		}
@@ -1939,6 +1953,7 @@ namespace CYDERIX
 			if (!flag)
 			{
 				Image image = Image.FromFile("b040.bmp");
+				this.Button1.BackgroundImage?.Dispose();
 				this.Button1.BackgroundImage = image;
 			}
 		}
@@ -1949,6 +1964,7 @@ namespace CYDERIX
 			if (!flag)
 			{
 				Image image = Image.FromFile("b011.bmp");
+				this.Button2.BackgroundImage?.Dispose();
 				this.Button2.BackgroundImage = image;
 			}
 		}
@@ -1959,6 +1975,7 @@ namespace CYDERIX
 			if (!flag)
 			{
 				Image image = Image.FromFile("b010.bmp");
+				this.Button2.BackgroundImage?.Dispose();
 				this.Button2.BackgroundImage = image;
 			}
 		}
@@ -1969,6 +1986,7 @@ namespace CYDERIX
 			if (!flag)
 			{
 				Image image = Image.FromFile("b091.bmp");
+				this.Button3.BackgroundImage?.Dispose();
 				this.Button3.BackgroundImage = image;
 			}
 		}
@@ -1979,6 +1997,7 @@ namespace CYDERIX
 			if (!flag)
 			{
 				Image image = Image.FromFile("b090.bmp");
+				this.Button3.BackgroundImage?.Dispose();
 				this.Button3.BackgroundImage = image;
 			}
 		}
@@ -1989,6 +2008,7 @@ namespace CYDERIX
 			if (!flag)
 			{
 				Image image = Image.FromFile("b031.bmp");
+				this.Button4.BackgroundImage?.Dispose();
 				this.Button4.BackgroundImage = image;
 			}
 		}
@@ -1999,6 +2019,7 @@ namespace CYDERIX
 			if (!flag)
 			{
 				Image image = Image.FromFile("b030.bmp");
+				this.Button4.BackgroundImage?.Dispose();
 				this.Button4.BackgroundImage = image;
 			}
 		}

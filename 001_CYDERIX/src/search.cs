@@ -1696,9 +1696,8 @@ namespace CYDERIX
 				TextBox6.Focus();
 				return ;
 			}
-			// Age 1 becomes a birth year by subtracting it from the current year. For example, in
-			// 2024 an age of 30 gives 1994. The result is used for the upper birth-date bound,
-			// because a smaller age means a later birth date.
+			// Age 1 gives the upper birth-date bound, because a smaller age means a later birth
+			// date. Its birth year (2024 - 30 = 1994) is only checked here.
 			y12 = Conversion.Val(sys_nen) - Conversion.Val(ni1) + "";
 			if (Conversion.Val(y12) < 0) {
                 Interaction.MsgBox("年齢の計算ができません再度入力をしてください");
@@ -1711,8 +1710,7 @@ namespace CYDERIX
 				TextBox4.Focus();
 				return ;
 			}
-			// Age 2 becomes the lower birth-date bound. For example, in 2024 an age of 40 gives
-			// 2040 - 40, which is 1984, and the bound is 1984/MM/dd of today.
+			// Age 2 gives the lower birth-date bound. Its birth year is only checked here.
 			y11 = Conversion.Val(sys_nen) - Conversion.Val(ni2) + "";
 			if (Conversion.Val(y11) < 0) {
                 Interaction.MsgBox("年齢の計算ができません再度入力をしてください");
@@ -1730,14 +1728,14 @@ namespace CYDERIX
 			// w3 pairs with ni1, and w2 pairs with ni2. Swapping either pair would reverse the
 			// birth-date range.
 			if (StringType.StrCmp(w3, "", false) == 0 & ! (StringType.StrCmp(ni1, "", false) == 0)) {
-				// The bound is one year earlier than y12, so an age of 30 in 2024 gives an upper
-				// bound of 1993/MM/dd. This counts only members who have already turned 30 by
-				// today. The bound is used only when no explicit birth date was typed, and a typed
-				// date always wins.
-				w3 = Strings.Format(Conversion.Val(y12) - 1, "") + "/" + sys_tuki + "/" + sys_hi;
+				// Members who have turned ni1 by today: on 2024/05/06 an age of 30 gives an upper
+				// bound of 1994/05/06 (a 29 February gives the 28th). The bound is used only when
+				// no explicit birth date was typed, and a typed date always wins.
+				w3 = Strings.Format(DateAndTime.Today.AddYears(-(int)Conversion.Val(ni1)), "yyyy/MM/dd");
 			}
 			if (StringType.StrCmp(w2, "", false) == 0 & ! (StringType.StrCmp(ni2, "", false) == 0)) {
-				w2 = Strings.Format(Conversion.Val(y11), "") + "/" + sys_tuki + "/" + sys_hi;
+				// Members not yet ni2 + 1: on 2024/05/06 an age of 40 gives 1983/05/07.
+				w2 = Strings.Format(DateAndTime.Today.AddYears(-(int)Conversion.Val(ni2) - 1).AddDays(1), "yyyy/MM/dd");
 			}
 			string w5 = Date7.Text;
 			if (StringType.StrCmp(w5, "____/__/__", false) == 0) {
@@ -2097,7 +2095,7 @@ namespace CYDERIX
 		}
 		/// <summary>
 		/// Clears every filter and turns Multiline off on all the text boxes. The radio buttons are
-		/// all unchecked, which leaves gender unfiltered.
+		/// all unchecked, which leaves gender unfiltered, and so are the 情報Ｂ check boxes.
 		/// </summary>
 		private void Button1_Click(System.Object eventSender, System.EventArgs eventArgs)
 		{
@@ -2108,6 +2106,12 @@ namespace CYDERIX
 			RadioButton1.Checked = false;
 			RadioButton2.Checked = false;
 			RadioButton3.Checked = false;
+			CheckBox1.Checked = false;
+			CheckBox2.Checked = false;
+			CheckBox3.Checked = false;
+			CheckBox4.Checked = false;
+			CheckBox5.Checked = false;
+			CheckBox6.Checked = false;
 			Date7.Text = "";
 			Date8.Text = "";
 			Date9.Text = "";
@@ -2517,6 +2521,7 @@ namespace CYDERIX
 			if (Module1.body_color != 0) {
 				return ;
 			}
+			Button3.BackgroundImage?.Dispose();
 			Button3.BackgroundImage = Image.FromFile("b091.bmp");
 		}
 
@@ -2525,6 +2530,7 @@ namespace CYDERIX
 			if (Module1.body_color != 0) {
 				return ;
 			}
+			Button3.BackgroundImage?.Dispose();
 			Button3.BackgroundImage = Image.FromFile("b090.bmp");
 		}
 
@@ -2533,6 +2539,7 @@ namespace CYDERIX
 			if (Module1.body_color != 0) {
 				return ;
 			}
+			Button2.BackgroundImage?.Dispose();
 			Button2.BackgroundImage = Image.FromFile("m206.bmp");
 		}
 
@@ -2541,6 +2548,7 @@ namespace CYDERIX
 			if (Module1.body_color != 0) {
 				return ;
 			}
+			Button2.BackgroundImage?.Dispose();
 			Button2.BackgroundImage = Image.FromFile("m106.bmp");
 		}
 
@@ -2549,6 +2557,7 @@ namespace CYDERIX
 			if (Module1.body_color != 0) {
 				return ;
 			}
+			Button1.BackgroundImage?.Dispose();
 			Button1.BackgroundImage = Image.FromFile("b031.bmp");
 		}
 
@@ -2557,6 +2566,7 @@ namespace CYDERIX
 			if (Module1.body_color != 0) {
 				return ;
 			}
+			Button1.BackgroundImage?.Dispose();
 			Button1.BackgroundImage = Image.FromFile("b030.bmp");
 		}
 
@@ -2587,6 +2597,7 @@ namespace CYDERIX
 			if (Module1.body_color != 0) {
 				return ;
 			}
+			Button1.BackgroundImage?.Dispose();
 			Button1.BackgroundImage = Image.FromFile("b031.bmp");
 		}
 
@@ -2595,6 +2606,7 @@ namespace CYDERIX
 			if (Module1.body_color != 0) {
 				return ;
 			}
+			Button1.BackgroundImage?.Dispose();
 			Button1.BackgroundImage = Image.FromFile("b030.bmp");
 		}
 
@@ -2603,6 +2615,7 @@ namespace CYDERIX
 			if (Module1.body_color != 0) {
 				return ;
 			}
+			Button2.BackgroundImage?.Dispose();
 			Button2.BackgroundImage = Image.FromFile("m206.bmp");
 		}
 
@@ -2611,6 +2624,7 @@ namespace CYDERIX
 			if (Module1.body_color != 0) {
 				return ;
 			}
+			Button2.BackgroundImage?.Dispose();
 			Button2.BackgroundImage = Image.FromFile("m106.bmp");
 		}
 
@@ -2619,6 +2633,7 @@ namespace CYDERIX
 			if (Module1.body_color != 0) {
 				return ;
 			}
+			Button3.BackgroundImage?.Dispose();
 			Button3.BackgroundImage = Image.FromFile("b091.bmp");
 		}
 
@@ -2627,6 +2642,7 @@ namespace CYDERIX
 			if (Module1.body_color != 0) {
 				return ;
 			}
+			Button3.BackgroundImage?.Dispose();
 			Button3.BackgroundImage = Image.FromFile("b090.bmp");
 		}
 	}

@@ -103,6 +103,7 @@ namespace Members.Tests
 				form.ShowDialog();
 				Assert.Equal(new[] { "このデータは、削除されていてます。" }, answer.Texts);
 				Assert.Equal(1, Module1.i_del);
+				Assert.Null(Module1.SQLCon);
 			}
 		}
 

@@ -72,6 +72,28 @@ namespace Members.Tests
 			}
 		}
 
+		[Fact]
+		public void Ages_30_to_40_list_the_members_who_are_30_to_40_today()
+		{
+			Shop.Search("search");
+			System.DateTime today = System.DateTime.Today;
+			Shop.Member("9300000011", "年齢二十九", "ねんれい", 1, today.AddYears(-30).AddDays(1).ToString("yyyy/MM/dd"), "", 0);
+			Shop.Member("9300000012", "年齢三十", "ねんれい", 1, today.AddYears(-30).ToString("yyyy/MM/dd"), "", 0);
+			Shop.Member("9300000013", "年齢四十", "ねんれい", 1, today.AddYears(-41).AddDays(1).ToString("yyyy/MM/dd"), "", 0);
+			Shop.Member("9300000014", "年齢四十一", "ねんれい", 1, today.AddYears(-41).ToString("yyyy/MM/dd"), "", 0);
+			using (var answer = new MsgBoxAnswer())
+			{
+				List<string> codes = Search(answer, f =>
+				{
+					Handler.Get<TextBox>(f, "TextBox1").Text = "9300000011";
+					Handler.Get<TextBox>(f, "TextBox5").Text = "9300000014";
+					Handler.Get<TextBox>(f, "TextBox6").Text = "30";
+					Handler.Get<TextBox>(f, "TextBox4").Text = "40";
+				});
+				Assert.Equal(new[] { "9300000012", "9300000013" }, codes);
+			}
+		}
+
 		[Theory]
 		[InlineData("TextBox1", "93A", "顧客コードは、１０桁の数字だけでお願いします")]
 		[InlineData("TextBox6", "200", "年齢１は、0～199までの数字だけでお願いします")]
