@@ -24,14 +24,14 @@ namespace CYDERIX
 			this.set_me_black();
 
 			FileSystem.FileOpen(1, "MailSubject_saitouroku.txt", OpenMode.Input);
-			FileSystem.Input(1, ref Module1.sendsubject2);
+			Module1.sendsubject2 = FileSystem.LineInput(1);
 			FileSystem.FileClose(1);
 			FileSystem.FileOpen(1, "mailbody_saitouroku.txt", OpenMode.Input);
 			Module1.bodycount2 = 0;
 			while (!FileSystem.EOF(1))
 			{
 				Module1.bodycount2 = checked(Module1.bodycount2 + 1);
-				FileSystem.Input(1, ref Module1.sendbody2[Module1.bodycount2]);
+				Module1.sendbody2[Module1.bodycount2] = FileSystem.LineInput(1);
 			}
 			FileSystem.FileClose(1);
 

@@ -31,7 +31,7 @@ namespace IXRETO
 				FileSystem.FileOpen(1, "..\\..\\VELRERO_SHOPPERS_member_input\\bin\\MailSubject_touroku.txt", OpenMode.Input);
 
 				subject = withBlock.TextBox1.Text;
-				FileSystem.Input(1, ref subject);
+				subject = FileSystem.LineInput(1);
 				withBlock.TextBox1.Text = subject;
 
 				FileSystem.FileClose();
@@ -41,7 +41,7 @@ namespace IXRETO
 				string testdata = "";
 				while (!FileSystem.EOF(1))
 				{
-					FileSystem.Input(1, ref testdata);
+					testdata = FileSystem.LineInput(1);
 					data = data + testdata + "\r\n";
 				}
 				data = data.Replace("$1", "［顧客番号］");
@@ -57,9 +57,8 @@ namespace IXRETO
 				if (string.Compare(FileSystem.Dir("..\\..\\VELRERO_SHOPPERS_member_input\\bin\\logo.bmp"), "", false) != 0)
 				{
 					withBlock.TextBox4.Text = "..\\..\\VELRERO_SHOPPERS_member_input\\bin\\logo.bmp";
-					var s = new FileStream(withBlock.TextBox4.Text, FileMode.Open);
-					withBlock.PictureBox1.Image = Image.FromStream(s);
-					s.Close();
+					using (var s = new FileStream(withBlock.TextBox4.Text, FileMode.Open))
+						withBlock.PictureBox1.Image = new Bitmap(Image.FromStream(s));
 				}
 
 				// 再会員登録時期時
@@ -68,7 +67,7 @@ namespace IXRETO
 
 				{ var withBlock1 = this.TextBox2;
 					subject = withBlock1.Text;
-					FileSystem.Input(1, ref subject);
+					subject = FileSystem.LineInput(1);
 					withBlock1.Text = subject;
 				}
 
@@ -80,7 +79,7 @@ namespace IXRETO
 				testdata = "";
 				while (!FileSystem.EOF(1))
 				{
-					FileSystem.Input(1, ref testdata);
+					testdata = FileSystem.LineInput(1);
 					data = data + testdata + "\r\n";
 				}
 				data = data.Replace("$1", "［顧客番号］");
@@ -98,7 +97,7 @@ namespace IXRETO
 
 				{ var withBlock2 = this.TextBox3;
 					subject = withBlock2.Text;
-					FileSystem.Input(1, ref subject);
+					subject = FileSystem.LineInput(1);
 					withBlock2.Text = subject;
 				}
 
@@ -111,7 +110,7 @@ namespace IXRETO
 				while (!FileSystem.EOF(1))
 				{
 
-					FileSystem.Input(1, ref testdata);
+					testdata = FileSystem.LineInput(1);
 					data = data + testdata + "\r\n";
 
 				}
@@ -182,10 +181,9 @@ namespace IXRETO
 				}
 				else
 				{
+					using (var s = new FileStream(ofd.FileName, FileMode.Open))
+						PictureBox1.Image = new Bitmap(Image.FromStream(s));
 					TextBox4.Text = ofd.FileName;
-					var s = new FileStream(ofd.FileName, FileMode.Open);
-					PictureBox1.Image = Image.FromStream(s);
-					s.Close();
 				}
 
 			}
@@ -249,7 +247,7 @@ namespace IXRETO
 
 				FileSystem.FileOpen(1, "test.txt", OpenMode.Input);
 
-				FileSystem.Input(1, ref Module1.sendsubject1);
+				Module1.sendsubject1 = FileSystem.LineInput(1);
 
 				FileSystem.FileClose();
 
@@ -260,7 +258,7 @@ namespace IXRETO
 				{
 					Module1.bodycount1 = checked(Module1.bodycount1 + 1);
 
-					FileSystem.Input(1, ref Module1.sendbody1[Module1.bodycount1]);
+					Module1.sendbody1[Module1.bodycount1] = FileSystem.LineInput(1);
 				}
 
 				FileSystem.FileClose();
@@ -343,7 +341,7 @@ namespace IXRETO
 
 				// メールサブジェクト時
 				FileSystem.FileOpen(1, "test.txt", OpenMode.Input);
-				FileSystem.Input(1, ref Module1.sendsubject2);
+				Module1.sendsubject2 = FileSystem.LineInput(1);
 				FileSystem.FileClose();
 
 				// メールメッセージ時
@@ -351,7 +349,7 @@ namespace IXRETO
 				while (!FileSystem.EOF(1))
 				{
 					Module1.bodycount2 = checked(Module1.bodycount2 + 1);
-					FileSystem.Input(1, ref Module1.sendbody2[Module1.bodycount2]);
+					Module1.sendbody2[Module1.bodycount2] = FileSystem.LineInput(1);
 				}
 				FileSystem.FileClose();
 
@@ -400,7 +398,7 @@ namespace IXRETO
 
 			// メールサブジェクト時
 			FileSystem.FileOpen(1, "test.txt", OpenMode.Input);
-			FileSystem.Input(1, ref Module1.sendsubject);
+			Module1.sendsubject = FileSystem.LineInput(1);
 			FileSystem.FileClose();
 
 			// メールメッセージ時
@@ -408,7 +406,7 @@ namespace IXRETO
 			while (!FileSystem.EOF(1))
 			{
 				Module1.bodycount = checked(Module1.bodycount + 1);
-				FileSystem.Input(1, ref Module1.sendbody[Module1.bodycount]);
+				Module1.sendbody[Module1.bodycount] = FileSystem.LineInput(1);
 				if (string.Compare(Module1.sendbody[Module1.bodycount], "!!point", false) == 0)
 				{
 					Module1.bodypoint = Module1.bodycount;
@@ -530,7 +528,6 @@ namespace IXRETO
 			string[] fname;
 			fname = (string[])e.Data.GetData(DataFormats.FileDrop, true);
 
-			TextBox4.Text = fname[0];
 			// ロゴファイル時
 			if ((Strings.InStr(fname[0], ".bmp", CompareMethod.Binary) == 0 & Strings.InStr(fname[0], ".BMP", CompareMethod.Binary) == 0))
 			{
@@ -539,10 +536,9 @@ namespace IXRETO
 			}
 			else
 			{
-				var s = new FileStream(fname[0], FileMode.Open);
-				PictureBox1.Image = Image.FromStream(s);
-				s.Close();
-
+				using (var s = new FileStream(fname[0], FileMode.Open))
+					PictureBox1.Image = new Bitmap(Image.FromStream(s));
+				TextBox4.Text = fname[0];
 			}
 
 		}
@@ -575,6 +571,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b151.bmp");
+				Button2.BackgroundImage?.Dispose();
 				Button2.BackgroundImage = img;
 
 			}
@@ -586,6 +583,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b150.bmp");
+				Button2.BackgroundImage?.Dispose();
 				Button2.BackgroundImage = img;
 
 			}
@@ -597,6 +595,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b151.bmp");
+				Button4.BackgroundImage?.Dispose();
 				Button4.BackgroundImage = img;
 
 			}
@@ -608,6 +607,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b150.bmp");
+				Button4.BackgroundImage?.Dispose();
 				Button4.BackgroundImage = img;
 
 			}
@@ -621,6 +621,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b091.bmp");
+				Button5.BackgroundImage?.Dispose();
 				Button5.BackgroundImage = img;
 
 			}
@@ -632,6 +633,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b090.bmp");
+				Button5.BackgroundImage?.Dispose();
 				Button5.BackgroundImage = img;
 
 			}
@@ -645,6 +647,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b011.bmp");
+				Button6.BackgroundImage?.Dispose();
 				Button6.BackgroundImage = img;
 
 			}
@@ -656,6 +659,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b010.bmp");
+				Button6.BackgroundImage?.Dispose();
 				Button6.BackgroundImage = img;
 
 			}
@@ -668,6 +672,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b151.bmp");
+				Button3.BackgroundImage?.Dispose();
 				Button3.BackgroundImage = img;
 
 			}
@@ -679,6 +684,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b150.bmp");
+				Button3.BackgroundImage?.Dispose();
 				Button3.BackgroundImage = img;
 
 			}
@@ -690,6 +696,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b011.bmp");
+				Button6.BackgroundImage?.Dispose();
 				Button6.BackgroundImage = img;
 
 			}
@@ -701,6 +708,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b010.bmp");
+				Button6.BackgroundImage?.Dispose();
 				Button6.BackgroundImage = img;
 
 			}
@@ -712,6 +720,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b091.bmp");
+				Button5.BackgroundImage?.Dispose();
 				Button5.BackgroundImage = img;
 
 			}
@@ -723,6 +732,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b090.bmp");
+				Button5.BackgroundImage?.Dispose();
 				Button5.BackgroundImage = img;
 
 			}
@@ -734,6 +744,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b151.bmp");
+				Button2.BackgroundImage?.Dispose();
 				Button2.BackgroundImage = img;
 
 			}
@@ -745,6 +756,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b150.bmp");
+				Button2.BackgroundImage?.Dispose();
 				Button2.BackgroundImage = img;
 
 			}
@@ -756,6 +768,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b151.bmp");
+				Button3.BackgroundImage?.Dispose();
 				Button3.BackgroundImage = img;
 
 			}
@@ -767,6 +780,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b150.bmp");
+				Button3.BackgroundImage?.Dispose();
 				Button3.BackgroundImage = img;
 
 			}
@@ -778,6 +792,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b151.bmp");
+				Button4.BackgroundImage?.Dispose();
 				Button4.BackgroundImage = img;
 
 			}
@@ -789,6 +804,7 @@ namespace IXRETO
 			if (Module1.body_color == 0)
 			{
 				var img = Image.FromFile("b150.bmp");
+				Button4.BackgroundImage?.Dispose();
 				Button4.BackgroundImage = img;
 
 			}

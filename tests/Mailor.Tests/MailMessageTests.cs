@@ -30,7 +30,7 @@ namespace Mailor.Tests
 
 		private static string Shop => ((string)Db.Rows("SELECT ADDRESS from システム").First()[0]).Trim();
 
-		private const string AddedLine = "ご来店の際は会員カードをお持ちください。ポイントは次回のお買い物から一ポイント単位でご利用いただけます。";
+		private const string AddedLine = "ご来店の際は会員カードをお持ちください, ポイントは次回のお買い物から一ポイント単位でご利用いただけます。";
 
 		private static string[] Lines(string text) => text.Split(new[] { '\r', '\n' }, StringSplitOptions.RemoveEmptyEntries);
 
@@ -51,15 +51,15 @@ namespace Mailor.Tests
 				Assert.Contains("［ポイントメッセージ］", Handler.Get<RichTextBox>(form, "RichTextBox3").Text);
 				Assert.Equal("会員登録ありがとうございます", Handler.Get<TextBox>(form, "TextBox1").Text);
 
-				Handler.Get<TextBox>(form, "TextBox1").Text = "新しい件名";
-				// A line longer than the box is wide: it is saved as one line, not as displayed.
+				Handler.Get<TextBox>(form, "TextBox1").Text = "新しい件名, ようこそ";
+				// A line with a comma, longer than the box is wide: it is saved as one line, not as displayed.
 				Handler.Get<RichTextBox>(form, "RichTextBox1").Text += AddedLine;
 				edited = Lines(Handler.Get<RichTextBox>(form, "RichTextBox1").Text);
 				Handler.Call(form, "Button6_Click");
 				Assert.Equal(new[] { "登録しました" }, answer.Texts);
 			}
 			string bin = Path.Combine(top, "VELRERO_SHOPPERS_member_input", "bin");
-			Assert.Equal("新しい件名", File.ReadAllText(Path.Combine(bin, "MailSubject_touroku.txt")).Trim());
+			Assert.Equal("新しい件名, ようこそ", File.ReadAllText(Path.Combine(bin, "MailSubject_touroku.txt")).Trim());
 			string saved = File.ReadAllText(Path.Combine(bin, "MailBody_touroku.txt"));
 			Assert.Contains("$1", saved);
 			Assert.Contains("$2", saved);
@@ -68,8 +68,26 @@ namespace Mailor.Tests
 			{
 				form.Show();
 				Assert.Equal(edited, Lines(Handler.Get<RichTextBox>(form, "RichTextBox1").Text));
+				Assert.Equal("新しい件名, ようこそ", Handler.Get<TextBox>(form, "TextBox1").Text);
 			}
 			Assert.Contains("!!point", File.ReadAllText(Path.Combine(top, "VELRERO_SHOPPERS_Pointset", "bin", "mailbody.txt")));
+		}
+
+		[Fact]
+		public void A_dropped_file_that_is_not_a_BMP_is_refused_and_not_saved_as_the_logo()
+		{
+			string top = Layout();
+			File.WriteAllText("logo.png", "not a bmp");
+			using (var answer = new MsgBoxAnswer())
+			using (var form = new mail_message())
+			{
+				form.Show();
+				var drop = new DataObject(DataFormats.FileDrop, new[] { Path.GetFullPath("logo.png") });
+				Handler.Call(form, "TextBox4_DragDrop", new DragEventArgs(drop, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy));
+				Handler.Call(form, "Button6_Click");
+				Assert.StartsWith("添付できる画像ファイルではありません。", answer.Texts.First());
+			}
+			Assert.False(File.Exists(Path.Combine(top, "VELRERO_SHOPPERS_member_input", "bin", "logo.bmp")));
 		}
 
 		[Fact]
