@@ -52,7 +52,7 @@ Public Class Form1
 
         xsw = "c:\SHOPPERS\KEN_ALL.CSV"
         ' Dir returns "" when the file is absent; only then is the user asked to pick a file, and
-        ' cancelling leaves the handler.
+        ' cancelling shows the buttons again and leaves the handler.
         If Dir("c:\SHOPPERS\KEN_ALL.CSV") = "" Then
             OpenFileDlg.InitialDirectory = "c:\SHOPPERS\"       'ディレクトリの指定
             OpenFileDlg.Filter = "CSV files (*.csv)|*.csv|All files (*.*)|*.*"
@@ -62,6 +62,9 @@ Public Class Form1
             If OpenFileDlg.ShowDialog() = DialogResult.OK Then       'ダイアログ表示
                 xsw = OpenFileDlg.FileName
             Else
+                Button4.Visible = True
+                Button2.Visible = True
+                Button1.Visible = True
                 Exit Sub
             End If
         End If
@@ -93,50 +96,57 @@ Public Class Form1
         Dim xc As String        'Ｃ住所
         ' Each record must hold exactly 15 comma-separated fields, or later fields shift into the
         ' wrong variables.
-        Do While EOF(1) = False
-            Input(1, x1)
-            Input(1, x2)
-            Input(1, x3)
-            Input(1, x4)
-            Input(1, x5)
-            Input(1, x6)
-            Input(1, x7)
-            Input(1, x8)
-            Input(1, x9)
-            Input(1, x10)
-            Input(1, x11)
-            Input(1, x12)
-            Input(1, x13)
-            Input(1, x14)
-            Input(1, x15)
-            s = s + 1            'カウント
-            ' Drops the part from the first full-width "（"; x10 "ABC（DEF）" gives xm 4 and keeps
-            ' "ABC". When "（" is the first character or absent, x10 is kept whole.
-            xm = InStr(x10, "（")
-            xc = x10
-            If xm > 1 Then
-                xc = Strings.Left(x10, xm - 1)
-            End If
-            ' x3 is the postal code; x8, x9 and the cut x10 join into the address.
-            xc = Strings.Left(x8 & x9 & xc, 40)
-            SQLCmd.CommandText = "INSERT into 郵便番号 values (@yubin, @jusho) "
-            ' The same command is reused for every row, so old parameters must be cleared or
-            ' @yubin would be added twice.
-            SQLCmd.Parameters.Clear()
-            SQLCmd.Parameters.AddWithValue("@yubin", x3)
-            SQLCmd.Parameters.AddWithValue("@jusho", xc)
-            SQLCmd.ExecuteNonQuery()
-            ' The count is shown only every 1000 rows, and DoEvents lets the label repaint during
-            ' the long loop.
-            If s Mod 1000 = 0 Then
-                Label2.Text = s
-                System.Windows.Forms.Application.DoEvents()
-            End If
-        Loop
-        Button4.Visible = True
-        Button2.Visible = True
-        Button1.Visible = True
-        Call clsCon()
+        Try
+            Do While EOF(1) = False
+                Input(1, x1)
+                Input(1, x2)
+                Input(1, x3)
+                Input(1, x4)
+                Input(1, x5)
+                Input(1, x6)
+                Input(1, x7)
+                Input(1, x8)
+                Input(1, x9)
+                Input(1, x10)
+                Input(1, x11)
+                Input(1, x12)
+                Input(1, x13)
+                Input(1, x14)
+                Input(1, x15)
+                s = s + 1            'カウント
+                ' Drops the part from the first full-width "（"; x10 "ABC（DEF）" gives xm 4 and keeps
+                ' "ABC". When "（" is the first character or absent, x10 is kept whole.
+                xm = InStr(x10, "（")
+                xc = x10
+                If xm > 1 Then
+                    xc = Strings.Left(x10, xm - 1)
+                End If
+                ' x3 is the postal code; x8, x9 and the cut x10 join into the address.
+                xc = Strings.Left(x8 & x9 & xc, 40)
+                SQLCmd.CommandText = "INSERT into 郵便番号 values (@yubin, @jusho) "
+                ' The same command is reused for every row, so old parameters must be cleared or
+                ' @yubin would be added twice.
+                SQLCmd.Parameters.Clear()
+                SQLCmd.Parameters.AddWithValue("@yubin", x3)
+                SQLCmd.Parameters.AddWithValue("@jusho", xc)
+                SQLCmd.ExecuteNonQuery()
+                ' The count is shown only every 1000 rows, and DoEvents lets the label repaint during
+                ' the long loop.
+                If s Mod 1000 = 0 Then
+                    Label2.Text = s
+                    System.Windows.Forms.Application.DoEvents()
+                End If
+            Loop
+        Finally
+            ' Whether the import ends or fails, the buttons come back and the connection and both
+            ' files are closed.
+            Button4.Visible = True
+            Button2.Visible = True
+            Button1.Visible = True
+            Call clsCon()
+            FileClose(1)
+            FileClose(2)
+        End Try
         Me.Close()
     End Sub
 
@@ -184,61 +194,64 @@ Public Class Form1
         s0 = s0 + 1
         xx = Label2.Text
         xx = LineInput(1)
-        Do While EOF(1) = False
-            Input(1, x1)
-            Input(1, x2)
-            Input(1, x3)
-            Input(1, x4)
-            Input(1, x5)
-            Input(1, x6)
-            ' x8, x9, x10 and xm are read before x7 and are written back in that same order.
-            Input(1, x8)
-            Input(1, x9)
-            Input(1, x10)
-            Input(1, xm)
-            Input(1, x7)
-            s = s + 1            'カウント
-            ' Ten-digit zero-padded record number; s 42 gives "0000000042".
-            xx = Strings.Right("000000000" & Format(s, ""), 10)
-            ' xs is not reset per record, so any value other than 男性 or 女性 repeats the previous
-            ' record's code.
-            If x3 = "男性" Then
-                xs = "1"
-            End If
-            If x3 = "女性" Then
-                xs = "2"
-            End If
-            Write(2, xx)
-            ' Five-digit form of the same number; from 100000 on only the last five digits remain,
-            ' so 123456 gives "23456".
-            xx = Strings.Right("000000000" & Format(s, ""), 5)
-            Write(2, xx)
-            Write(2, x1)
-            Write(2, x2)
-            Write(2, xs)
-            Write(2, x4)
-            Write(2, x5)
-            ' Splits "1234567" into "123-4567"; a shorter code gives shorter parts.
-            xx = Mid(x6, 1, 3)
-            xx = xx & "-" & Mid(x6, 4, 4)
-            Write(2, xx)
+        Try
+            Do While EOF(1) = False
+                Input(1, x1)
+                Input(1, x2)
+                Input(1, x3)
+                Input(1, x4)
+                Input(1, x5)
+                Input(1, x6)
+                ' x8, x9, x10 and xm are read before x7 and are written back in that same order.
+                Input(1, x8)
+                Input(1, x9)
+                Input(1, x10)
+                Input(1, xm)
+                Input(1, x7)
+                s = s + 1            'カウント
+                ' Ten-digit zero-padded record number; s 42 gives "0000000042".
+                xx = Strings.Right("000000000" & Format(s, ""), 10)
+                ' Any value other than 男性 or 女性, a blank one too, gives 0 (未設定).
+                xs = "0"
+                If x3 = "男性" Then
+                    xs = "1"
+                End If
+                If x3 = "女性" Then
+                    xs = "2"
+                End If
+                Write(2, xx)
+                ' Five-digit form of the same number; from 100000 on only the last five digits remain,
+                ' so 123456 gives "23456".
+                xx = Strings.Right("000000000" & Format(s, ""), 5)
+                Write(2, xx)
+                Write(2, x1)
+                Write(2, x2)
+                Write(2, xs)
+                Write(2, x4)
+                Write(2, x5)
+                ' Splits "1234567" into "123-4567"; a shorter code gives shorter parts.
+                xx = Mid(x6, 1, 3)
+                xx = xx & "-" & Mid(x6, 4, 4)
+                Write(2, xx)
 
-            Write(2, x8)
-            Write(2, x9)
-            Write(2, x10)
-            Write(2, xm)
-            Write(2, x7)
-            ' Fixed trailing fields, then the current time in the local culture format; WriteLine
-            ' ends the record.
-            Write(2, 0)
-            Write(2, "1900/01/01 00:00:00")
-            Write(2, 0)
-            Write(2, 0)
-            WriteLine(2, Now.ToString)
+                Write(2, x8)
+                Write(2, x9)
+                Write(2, x10)
+                Write(2, xm)
+                Write(2, x7)
+                ' Fixed trailing fields, then the current time in the local culture format; WriteLine
+                ' ends the record.
+                Write(2, 0)
+                Write(2, "1900/01/01 00:00:00")
+                Write(2, 0)
+                Write(2, 0)
+                WriteLine(2, Now.ToString)
 
-        Loop
-        FileClose(1)            'ファイルをクローズする
-        FileClose(2)            'ファイルをクローズする
+            Loop
+        Finally
+            FileClose(1)            'ファイルをクローズする
+            FileClose(2)            'ファイルをクローズする
+        End Try
 
     End Sub
 

@@ -12,9 +12,6 @@ Public Class PostalCodeImportTests
         Using f As New meldeno.Form1()
             Handler.Call(f, "Button4_Click")
         End Using
-        ' Button4 leaves its files open (the program ends with it); close them as the exit would.
-        GetType(FileSystem).GetMethod("CloseAllFiles", BindingFlags.NonPublic Or BindingFlags.Static, Nothing, {GetType(Assembly)}, Nothing).
-            Invoke(Nothing, {GetType(meldeno.Form1).Assembly})
 
         Dim rows = Db.Rows("SELECT * from 郵便番号 ORDER by 郵便番号")
         Assert.Equal(2, rows.Count)
@@ -22,5 +19,15 @@ Public Class PostalCodeImportTests
         Assert.Equal("東京都千代田区千代田", rows(0)(1).ToString().Trim())
         Assert.Equal("1030001", rows(1)(0).ToString().Trim())
         Assert.Equal(("東京都中央区" & longTown).Substring(0, 40), rows(1)(1).ToString().Trim())
+    End Sub
+
+    <Fact>
+    Public Sub Cancelling_the_file_choice_gives_the_buttons_back()
+        Handler.WorkDir("meldeno-cancel")
+        Using answer As New MsgBoxAnswer() With {.Inspect = Function(dialog) True}, f As New meldeno.Form1()
+            f.Show()
+            Handler.Call(f, "Button4_Click")
+            Assert.True(Handler.Get(Of Button)(f, "Button4").Visible And Handler.Get(Of Button)(f, "Button2").Visible)
+        End Using
     End Sub
 End Class
