@@ -395,6 +395,7 @@ namespace FENNOVO
 			{
 				Interaction.MsgBox("多重起動はできません。");
 				Application.Exit();
+				return;
 			}
 			string left;
 			string text;
@@ -676,7 +677,19 @@ namespace FENNOVO
 		{
 			if (Interaction.MsgBox("データのバックアップを行いますか？", MsgBoxStyle.YesNo) == MsgBoxResult.Yes)
 			{
-				gobackup();
+				// A read that fails partway leaves neither the file nor the connection open.
+				try
+				{
+					gobackup();
+				}
+				finally
+				{
+					FileSystem.FileClose(1);
+					if (Module1.SQLCon != null)
+					{
+						Module1.clsCon();
+					}
+				}
 			}
 			Close();
 		}
@@ -901,6 +914,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn3ImageFileName = Image.FromFile("m011.bmp");
+			Button3.BackgroundImage?.Dispose();
 			Button3.BackgroundImage = btn3ImageFileName;
 		}
 
@@ -911,6 +925,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn3ImageFileName = Image.FromFile("m010.bmp");
+			Button3.BackgroundImage?.Dispose();
 			Button3.BackgroundImage = btn3ImageFileName;
 		}
 
@@ -921,6 +936,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn2ImageFileName = Image.FromFile("m051.bmp");
+			Button2.BackgroundImage?.Dispose();
 			Button2.BackgroundImage = btn2ImageFileName;
 		}
 
@@ -931,6 +947,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn2ImageFileName = Image.FromFile("m050.bmp");
+			Button2.BackgroundImage?.Dispose();
 			Button2.BackgroundImage = btn2ImageFileName;
 		}
 
@@ -941,6 +958,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn1ImageFileName = Image.FromFile("m031.bmp");
+			Button1.BackgroundImage?.Dispose();
 			Button1.BackgroundImage = btn1ImageFileName;
 		}
 
@@ -951,6 +969,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn1ImageFileName = Image.FromFile("m030.bmp");
+			Button1.BackgroundImage?.Dispose();
 			Button1.BackgroundImage = btn1ImageFileName;
 		}
 
@@ -961,6 +980,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn4ImageFileName = Image.FromFile("m041.bmp");
+			Button4.BackgroundImage?.Dispose();
 			Button4.BackgroundImage = btn4ImageFileName;
 		}
 
@@ -971,6 +991,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn4ImageFileName = Image.FromFile("m040.bmp");
+			Button4.BackgroundImage?.Dispose();
 			Button4.BackgroundImage = btn4ImageFileName;
 		}
 
@@ -981,6 +1002,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn5ImageFileName = Image.FromFile("m061.bmp");
+			Button5.BackgroundImage?.Dispose();
 			Button5.BackgroundImage = btn5ImageFileName;
 		}
 
@@ -991,6 +1013,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn5ImageFileName = Image.FromFile("m060.bmp");
+			Button5.BackgroundImage?.Dispose();
 			Button5.BackgroundImage = btn5ImageFileName;
 		}
 
@@ -1001,6 +1024,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn6ImageFileName = Image.FromFile("m021.bmp");
+			Button6.BackgroundImage?.Dispose();
 			Button6.BackgroundImage = btn6ImageFileName;
 		}
 
@@ -1011,6 +1035,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn6ImageFileName = Image.FromFile("m020.bmp");
+			Button6.BackgroundImage?.Dispose();
 			Button6.BackgroundImage = btn6ImageFileName;
 		}
 
@@ -1028,6 +1053,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn1ImageFileName = Image.FromFile("m031.bmp");
+			Button1.BackgroundImage?.Dispose();
 			Button1.BackgroundImage = btn1ImageFileName;
 		}
 
@@ -1038,6 +1064,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn1ImageFileName = Image.FromFile("m030.bmp");
+			Button1.BackgroundImage?.Dispose();
 			Button1.BackgroundImage = btn1ImageFileName;
 		}
 
@@ -1048,6 +1075,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn2ImageFileName = Image.FromFile("m051.bmp");
+			Button2.BackgroundImage?.Dispose();
 			Button2.BackgroundImage = btn2ImageFileName;
 		}
 
@@ -1058,6 +1086,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn2ImageFileName = Image.FromFile("m050.bmp");
+			Button2.BackgroundImage?.Dispose();
 			Button2.BackgroundImage = btn2ImageFileName;
 		}
 
@@ -1068,6 +1097,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn3ImageFileName = Image.FromFile("m011.bmp");
+			Button3.BackgroundImage?.Dispose();
 			Button3.BackgroundImage = btn3ImageFileName;
 		}
 
@@ -1078,6 +1108,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn3ImageFileName = Image.FromFile("m010.bmp");
+			Button3.BackgroundImage?.Dispose();
 			Button3.BackgroundImage = btn3ImageFileName;
 		}
 
@@ -1088,6 +1119,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn4ImageFileName = Image.FromFile("m041.bmp");
+			Button4.BackgroundImage?.Dispose();
 			Button4.BackgroundImage = btn4ImageFileName;
 		}
 
@@ -1098,6 +1130,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn4ImageFileName = Image.FromFile("m040.bmp");
+			Button4.BackgroundImage?.Dispose();
 			Button4.BackgroundImage = btn4ImageFileName;
 		}
 
@@ -1108,6 +1141,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn5ImageFileName = Image.FromFile("m061.bmp");
+			Button5.BackgroundImage?.Dispose();
 			Button5.BackgroundImage = btn5ImageFileName;
 		}
 
@@ -1118,6 +1152,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn5ImageFileName = Image.FromFile("m060.bmp");
+			Button5.BackgroundImage?.Dispose();
 			Button5.BackgroundImage = btn5ImageFileName;
 		}
 
@@ -1128,6 +1163,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn6ImageFileName = Image.FromFile("m021.bmp");
+			Button6.BackgroundImage?.Dispose();
 			Button6.BackgroundImage = btn6ImageFileName;
 		}
 
@@ -1138,6 +1174,7 @@ namespace FENNOVO
 				return;
 			}
 			Image btn6ImageFileName = Image.FromFile("m020.bmp");
+			Button6.BackgroundImage?.Dispose();
 			Button6.BackgroundImage = btn6ImageFileName;
 		}
 	}
