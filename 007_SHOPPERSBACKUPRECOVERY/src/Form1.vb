@@ -34,10 +34,16 @@ Public Class Form1
                 MsgBox("バックアップの置いてあるフォルダを指定してください！")
                 Exit Sub
             End If
-            system_table_recovery()
-            rate_table_recovery()
-            kaiinmeibo_table_recovery()
-            kaiinrireki_table_recovery()
+            ' A step that fails partway leaves neither file number 1 nor the connection open.
+            Try
+                system_table_recovery()
+                rate_table_recovery()
+                kaiinmeibo_table_recovery()
+                kaiinrireki_table_recovery()
+            Finally
+                FileClose()
+                If Not SQLCon Is Nothing Then clsCon()
+            End Try
             Me.Close()
         End If
 
@@ -383,8 +389,9 @@ Public Class Form1
             TextBox2.Text = System.IO.Path.GetFileName(TextBox1.Text)
             ' The prefix is everything before the first ".". For example,
             ' D:\bk\shop1.会員情報テーブル.csv gives TextBox3 = "shop1" and TextBox4 = "D:\bk". A name
-            ' with no "." makes InStr return 0, and Left(…, -1) then throws.
+            ' with no "." is the prefix as a whole.
             num = InStr(TextBox2.Text, ".")
+            If num = 0 Then num = Len(TextBox2.Text) + 1
             uda = Microsoft.VisualBasic.Left(TextBox2.Text, num - 1)
             TextBox3.Text = uda
             TextBox4.Text = System.IO.Path.GetDirectoryName(TextBox1.Text)
