@@ -654,23 +654,20 @@ namespace CYDERIX
 		/// </summary>
 		private void Mask1_LostFocus(object sender, EventArgs e)
 		{
-			bool flag = Operators.CompareString(this.Mask1.Text, "〒 ___-____", false) == 0;
-			if (!flag)
+			if (Operators.CompareString(this.Mask1.Text, "〒 ___-____", false) != 0)
 			{
 				// In "〒 123-4567", position 3 starts the three-digit group and position 7 starts
 				// the four-digit group. The "〒 " prefix and the hyphen fall outside both.
-				string expression = Strings.Mid(this.Mask1.Text, 3, 3);
-				string expression2 = Strings.Mid(this.Mask1.Text, 7, 4);
-				bool flag2 = !Information.IsNumeric(expression);
-				if (flag2)
+				string zip3 = Strings.Mid(this.Mask1.Text, 3, 3);
+				string zip4 = Strings.Mid(this.Mask1.Text, 7, 4);
+				if (!Information.IsNumeric(zip3))
 				{
 					Interaction.MsgBox("郵便番号には７桁までの数字を入れてください", MsgBoxStyle.OkOnly, null);
 					this.Mask1.Focus();
 				}
 				else
 				{
-					bool flag3 = !Information.IsNumeric(expression2);
-					if (flag3)
+					if (!Information.IsNumeric(zip4))
 					{
 						Interaction.MsgBox("郵便番号には７桁までの数字を入れてください", MsgBoxStyle.OkOnly, null);
 						this.Mask1.Focus();
@@ -684,10 +681,9 @@ namespace CYDERIX
 						Module1.setCon();
 						Module1.SQLCmd.CommandText = "SELECT * from 郵便番号 where 郵便番号 = @zip";
 						Module1.SQLCmd.Parameters.Clear();
-						Module1.SQLCmd.Parameters.AddWithValue("@zip", expression + expression2);
+						Module1.SQLCmd.Parameters.AddWithValue("@zip", zip3 + zip4);
 						Module1.SQLRead = Module1.SQLCmd.ExecuteReader();
-						bool flag4 = Module1.SQLRead.Read() && !Module1.SQLRead.IsDBNull(1);
-						if (flag4)
+						if (Module1.SQLRead.Read() && !Module1.SQLRead.IsDBNull(1))
 						{
 							this.TextBox7.Text = Strings.Trim(Module1.SQLRead.GetString(1));
 						}
@@ -703,42 +699,38 @@ namespace CYDERIX
 		/// </summary>
 		private void Date1_LostFocus(object sender, EventArgs e)
 		{
-			bool flag = Operators.CompareString(this.Date1.Text, "____/__/__", false) == 0;
-			if (!flag)
+			if (Operators.CompareString(this.Date1.Text, "____/__/__", false) != 0)
 			{
-				bool flag2 = Operators.CompareString(this.Date1.Text, "", false) == 0;
-				if (!flag2)
+				if (Operators.CompareString(this.Date1.Text, "", false) != 0)
 				{
 					// An unparsable date shows a message and returns focus. Execution still falls
 					// through to the age calculation below.
-					bool flag3 = !Information.IsDate(Strings.Mid(this.Date1.Text, 1, 10));
-					if (flag3)
+					if (!Information.IsDate(Strings.Mid(this.Date1.Text, 1, 10)))
 					{
 						Interaction.MsgBox("日付へ変換できません", MsgBoxStyle.OkOnly, null);
 						this.Date1.Focus();
 					}
-					string text = Strings.Mid(this.Date1.Text, 1, 4);
-					string text2 = Strings.Mid(this.Date1.Text, 6, 2);
-					string text3 = Strings.Mid(this.Date1.Text, 9, 2);
+					string birthYear = Strings.Mid(this.Date1.Text, 1, 4);
+					string birthMonth = Strings.Mid(this.Date1.Text, 6, 2);
+					string birthDay = Strings.Mid(this.Date1.Text, 9, 2);
 					// A text shorter than 10 characters is read as a two-digit-year layout
 					// "yy/MM/dd", so the year, month and day come from positions 1, 4 and 7
 					// instead of 1, 6 and 9.
-					bool flag4 = Strings.Len(this.Date1.Text) < 10;
-					if (flag4)
+					if (Strings.Len(this.Date1.Text) < 10)
 					{
-						text = Strings.Mid(this.Date1.Text, 1, 2);
-						text2 = Strings.Mid(this.Date1.Text, 4, 2);
-						text3 = Strings.Mid(this.Date1.Text, 7, 2);
+						birthYear = Strings.Mid(this.Date1.Text, 1, 2);
+						birthMonth = Strings.Mid(this.Date1.Text, 4, 2);
+						birthDay = Strings.Mid(this.Date1.Text, 7, 2);
 					}
-					string expression = Strings.Mid(Strings.Format(DateAndTime.Now, "yyyy/MM/dd"), 1, 4);
-					string s = Strings.Mid(Strings.Format(DateAndTime.Now, "yyyy/MM/dd"), 6, 2);
-					string expression2 = Strings.Mid(Strings.Format(DateAndTime.Now, "yyyy/MM/dd"), 9, 2);
+					string todayYear = Strings.Mid(Strings.Format(DateAndTime.Now, "yyyy/MM/dd"), 1, 4);
+					string todayMonth = Strings.Mid(Strings.Format(DateAndTime.Now, "yyyy/MM/dd"), 6, 2);
+					string todayDay = Strings.Mid(Strings.Format(DateAndTime.Now, "yyyy/MM/dd"), 9, 2);
 					// Age is (today as yyyyMMdd − birth as yyyyMMdd) / 10000, truncated by the int
 					// cast. For example, 20240315 − 19900410 = 339905, and 339905 / 10000 = 33.99,
 					// which gives 33. The MMdd part makes the result drop a year until the
 					// birthday has passed.
-					int num = checked((int)(Math.Round(Conversion.Val(expression + s + expression2) - Conversion.Val(text + text2 + text3)) / 10000.0));
-					this.Label26.Text = Strings.Trim(Conversion.Str(num));
+					int age = checked((int)(Math.Round(Conversion.Val(todayYear + todayMonth + todayDay) - Conversion.Val(birthYear + birthMonth + birthDay)) / 10000.0));
+					this.Label26.Text = Strings.Trim(Conversion.Str(age));
 				}
 			}
 		}
@@ -752,146 +744,135 @@ namespace CYDERIX
 			// Each length check stops at the first field that fails and puts focus back on it. The
 			// limits checked here (10 for the name, 20 for the reading, 30 for the others) are
 			// lower than the truncation lengths applied further down.
-			bool flag = Strings.Len(this.Edit1.Text) > 10;
-			if (flag)
+			if (Strings.Len(this.Edit1.Text) > 10)
 			{
 				Interaction.MsgBox("氏名は１０文字以内にお願いします", MsgBoxStyle.OkOnly, null);
 				this.Edit1.Focus();
 				return;
 			}
-			bool flag2 = Strings.Len(this.Edit2.Text) > 20;
-			if (flag2)
+			if (Strings.Len(this.Edit2.Text) > 20)
 			{
 				Interaction.MsgBox("氏名は２０文字以内にお願いします", MsgBoxStyle.OkOnly, null);
 				this.Edit2.Focus();
 				return;
 			}
-			bool flag3 = Strings.Len(this.TextBox7.Text) > 30;
-			if (flag3)
+			if (Strings.Len(this.TextBox7.Text) > 30)
 			{
 				Interaction.MsgBox("住所1は３０文字以内にお願いします", MsgBoxStyle.OkOnly, null);
 				this.TextBox7.Focus();
 				return;
 			}
-			bool flag4 = Strings.Len(this.TextBox9.Text) > 30;
-			if (flag4)
+			if (Strings.Len(this.TextBox9.Text) > 30)
 			{
 				Interaction.MsgBox("住所2は３０文字以内にお願いします", MsgBoxStyle.OkOnly, null);
 				this.TextBox9.Focus();
 				return;
 			}
-			bool flag5 = Strings.Len(this.TextBox11.Text) > 30;
-			if (flag5)
+			if (Strings.Len(this.TextBox11.Text) > 30)
 			{
 				Interaction.MsgBox("情報Ａは３０文字以内にお願いします", MsgBoxStyle.OkOnly, null);
 				this.TextBox11.Focus();
 				return;
 			}
-			bool flag6 = Strings.Len(this.TextBox12.Text) > 30;
-			if (flag6)
+			if (Strings.Len(this.TextBox12.Text) > 30)
 			{
 				Interaction.MsgBox("情報Ｂは３０文字以内にお願いします", MsgBoxStyle.OkOnly, null);
 				this.TextBox12.Focus();
 				return;
 			}
-			bool flag7 = Strings.Len(this.TextBox13.Text) > 30;
-			if (flag7)
+			if (Strings.Len(this.TextBox13.Text) > 30)
 			{
 				Interaction.MsgBox("情報Ｃは３０文字以内にお願いします", MsgBoxStyle.OkOnly, null);
 				this.TextBox13.Focus();
 				return;
 			}
-			string text = "";
-			string text2;
-			string text3;
-			string text4;
+			string infoB = "";
+			string birthYear;
+			string birthMonth;
+			string birthDay;
 			// A date counts as entered when it is longer than one character and is not the bare
 			// prompt. A blank date is stored as 1900-01-01. The loader treats year 1900 as "not
 			// set".
-			bool flag8 = Strings.Len(this.Date1.Text) > 1 & Operators.CompareString(this.Date1.Text, "____/__/__", false) != 0;
-			if (flag8)
+			if (Strings.Len(this.Date1.Text) > 1 & Operators.CompareString(this.Date1.Text, "____/__/__", false) != 0)
 			{
-				text2 = Strings.Mid(this.Date1.Text, 1, 4);
-				text3 = Strings.Mid(this.Date1.Text, 6, 2);
-				text4 = Strings.Mid(this.Date1.Text, 9, 2);
-				bool flag9 = Strings.Len(this.Date1.Text) < 10;
-				if (flag9)
+				birthYear = Strings.Mid(this.Date1.Text, 1, 4);
+				birthMonth = Strings.Mid(this.Date1.Text, 6, 2);
+				birthDay = Strings.Mid(this.Date1.Text, 9, 2);
+				if (Strings.Len(this.Date1.Text) < 10)
 				{
-					text2 = Strings.Mid(this.Date1.Text, 1, 2);
-					text3 = Strings.Mid(this.Date1.Text, 4, 2);
-					text4 = Strings.Mid(this.Date1.Text, 7, 2);
+					birthYear = Strings.Mid(this.Date1.Text, 1, 2);
+					birthMonth = Strings.Mid(this.Date1.Text, 4, 2);
+					birthDay = Strings.Mid(this.Date1.Text, 7, 2);
 				}
 			}
 			else
 			{
-				text2 = "1900";
-				text3 = "01";
-				text4 = "01";
+				birthYear = "1900";
+				birthMonth = "01";
+				birthDay = "01";
 			}
-			string text5;
-			string text6;
-			string text7;
-			bool flag10 = Strings.Len(this.Date2.Text) > 1 & Operators.CompareString(this.Date2.Text, "____/__/__", false) != 0;
-			if (flag10)
+			string joinYear;
+			string joinMonth;
+			string joinDay;
+			if (Strings.Len(this.Date2.Text) > 1 & Operators.CompareString(this.Date2.Text, "____/__/__", false) != 0)
 			{
-				text5 = Strings.Mid(this.Date2.Text, 1, 4);
-				text6 = Strings.Mid(this.Date2.Text, 6, 2);
-				text7 = Strings.Mid(this.Date2.Text, 9, 2);
-				bool flag11 = Strings.Len(this.Date2.Text) < 10;
-				if (flag11)
+				joinYear = Strings.Mid(this.Date2.Text, 1, 4);
+				joinMonth = Strings.Mid(this.Date2.Text, 6, 2);
+				joinDay = Strings.Mid(this.Date2.Text, 9, 2);
+				if (Strings.Len(this.Date2.Text) < 10)
 				{
-					text5 = Strings.Mid(this.Date2.Text, 1, 2);
-					text6 = Strings.Mid(this.Date2.Text, 4, 2);
-					text7 = Strings.Mid(this.Date2.Text, 7, 2);
+					joinYear = Strings.Mid(this.Date2.Text, 1, 2);
+					joinMonth = Strings.Mid(this.Date2.Text, 4, 2);
+					joinDay = Strings.Mid(this.Date2.Text, 7, 2);
 				}
 			}
 			else
 			{
-				text5 = "1900";
-				text6 = "01";
-				text7 = "01";
+				joinYear = "1900";
+				joinMonth = "01";
+				joinDay = "01";
 			}
 			// The six checkboxes are stored in 情報B as a space-separated list of their numbers. For
 			// example, boxes 1, 3 and 6 give "1 3 6 " before trimming. The loader restores them by
 			// searching for each digit.
 			if (this.CheckBox1.Checked)
 			{
-				text = "1 ";
+				infoB = "1 ";
 			}
 			if (this.CheckBox2.Checked)
 			{
-				text += "2 ";
+				infoB += "2 ";
 			}
 			if (this.CheckBox3.Checked)
 			{
-				text += "3 ";
+				infoB += "3 ";
 			}
 			if (this.CheckBox4.Checked)
 			{
-				text += "4 ";
+				infoB += "4 ";
 			}
 			if (this.CheckBox5.Checked)
 			{
-				text += "5 ";
+				infoB += "5 ";
 			}
 			if (this.CheckBox6.Checked)
 			{
-				text += "6 ";
+				infoB += "6 ";
 			}
 			// Sex is stored as 0 (unselected), 1 or 2. When no radio button is checked, the value
 			// stays 0.
-			int num = 0;
+			int sex = 0;
 			if (this.RadioButton1.Checked)
 			{
-				num = 0;
+				sex = 0;
 			}
 			if (this.RadioButton2.Checked)
 			{
-				num = 1;
+				sex = 1;
 			}
 			if (this.RadioButton3.Checked)
 			{
-				num = 2;
+				sex = 2;
 			}
 			// These truncations run after the length checks, so they only cut fields that were not
 			// checked above, such as mail at 256 characters.
@@ -905,15 +886,13 @@ namespace CYDERIX
 			this.TextBox13.Text = Strings.Left(this.TextBox13.Text, 40);
 			// A member card is produced only when the mail field is non-empty and contains "@".
 			// The QR text is the shop value from Module1, a space, and the trimmed member code.
-			bool flag12 = Operators.CompareString(this.TextBox2.Text, "", false) != 0 & Strings.InStr(this.TextBox2.Text, "@", CompareMethod.Binary) > 0;
-			if (flag12)
+			if (Operators.CompareString(this.TextBox2.Text, "", false) != 0 & Strings.InStr(this.TextBox2.Text, "@", CompareMethod.Binary) > 0)
 			{
 				QR_Encode_Class.QR_Encode qrEncoder = new QR_Encode_Class.QR_Encode();
 				Module1.K_num = Strings.Trim(Module1.K_CODE);
 				// A negative return from EncodeData aborts the whole save, so nothing is written
 				// when the QR image cannot be made.
-				bool flag13 = qrEncoder.EncodeData(1, 1, false, -1, 5, Module1.x_mise + " " + Strings.Trim(Module1.K_CODE), ".\\outpics.jpg", false, 255, 255) < 0;
-				if (flag13)
+				if (qrEncoder.EncodeData(1, 1, false, -1, 5, Module1.x_mise + " " + Strings.Trim(Module1.K_CODE), ".\\outpics.jpg", false, 255, 255) < 0)
 				{
 					Interaction.MsgBox("QRえらー", MsgBoxStyle.OkOnly, null);
 					return;
@@ -929,7 +908,7 @@ namespace CYDERIX
 			// Normalises the management number to 10 digits with leading zeros. For example, "42"
 			// becomes "0000000042". Str adds a leading space for positive numbers, and Trim
 			// removes it before padding.
-			string text8 = Strings.Right("00000000000" + Strings.Trim(Conversion.Str(Conversion.Val(this.Label6.Text))), 10);
+			string id = Strings.Right("00000000000" + Strings.Trim(Conversion.Str(Conversion.Val(this.Label6.Text))), 10);
 			// The row must match both the management number and the member code. Saving always
 			// sets the delete flag back to 0, so saving a loaded record also restores it.
 			Module1.SQLCmd.CommandText = "UPDATE 会員情報 set 会員コード = @code, 会員氏名 = @name, ふりがな = @kana, 性別 = @sex, 生年月日 = @birth, 入会日 = @joined, 郵便番号 = @zip, 住所１ = @addr1, 住所２ = @addr2, 情報A = @infoA, 情報B = @infoB, 情報C = @infoC, メール = @mail, 削除フラグ = 0, 更新日時 = @updated where 管理番号 = @id and 会員コード = @code";
@@ -937,9 +916,9 @@ namespace CYDERIX
 			Module1.SQLCmd.Parameters.AddWithValue("@code", Module1.K_CODE ?? "");
 			Module1.SQLCmd.Parameters.AddWithValue("@name", Strings.Trim(this.Edit1.Text));
 			Module1.SQLCmd.Parameters.AddWithValue("@kana", Strings.Trim(this.Edit2.Text));
-			Module1.SQLCmd.Parameters.AddWithValue("@sex", num);
-			Module1.SQLCmd.Parameters.AddWithValue("@birth", text2 + "-" + text3 + "-" + text4 + " 00:00:00");
-			Module1.SQLCmd.Parameters.AddWithValue("@joined", text5 + "-" + text6 + "-" + text7 + " 00:00:00");
+			Module1.SQLCmd.Parameters.AddWithValue("@sex", sex);
+			Module1.SQLCmd.Parameters.AddWithValue("@birth", birthYear + "-" + birthMonth + "-" + birthDay + " 00:00:00");
+			Module1.SQLCmd.Parameters.AddWithValue("@joined", joinYear + "-" + joinMonth + "-" + joinDay + " 00:00:00");
 			// Drops the leading "〒 " from the mask text so that only the digits and the hyphen are
 			// stored.
 			Module1.SQLCmd.Parameters.AddWithValue("@zip", Strings.Mid(Strings.Trim(this.Mask1.Text), 3));
@@ -947,17 +926,16 @@ namespace CYDERIX
 			Module1.SQLCmd.Parameters.AddWithValue("@addr2", Strings.Trim(this.TextBox9.Text));
 			Module1.SQLCmd.Parameters.AddWithValue("@infoA", Strings.Trim(this.TextBox11.Text));
 			// 情報B takes the checkbox list built above, not the contents of TextBox12.
-			Module1.SQLCmd.Parameters.AddWithValue("@infoB", Strings.Trim(text));
+			Module1.SQLCmd.Parameters.AddWithValue("@infoB", Strings.Trim(infoB));
 			Module1.SQLCmd.Parameters.AddWithValue("@infoC", Strings.Trim(this.TextBox13.Text));
 			Module1.SQLCmd.Parameters.AddWithValue("@mail", Strings.Trim(this.TextBox2.Text));
 			Module1.SQLCmd.Parameters.AddWithValue("@updated", Conversions.ToString(DateAndTime.Now));
-			Module1.SQLCmd.Parameters.AddWithValue("@id", text8);
+			Module1.SQLCmd.Parameters.AddWithValue("@id", id);
 			Module1.SQLCmd.ExecuteNonQuery();
 			Module1.clsCon();
 			// The reissue question is asked only after the row is written, and only for the same
 			// "@" condition that produced the QR image.
-			bool flag14 = Operators.CompareString(this.TextBox2.Text, "", false) != 0 & Strings.InStr(this.TextBox2.Text, "@", CompareMethod.Binary) > 0 && Interaction.MsgBox("会員カードを再発行しますか？", MsgBoxStyle.YesNo, null) == MsgBoxResult.Yes;
-			if (flag14)
+			if (Operators.CompareString(this.TextBox2.Text, "", false) != 0 & Strings.InStr(this.TextBox2.Text, "@", CompareMethod.Binary) > 0 && Interaction.MsgBox("会員カードを再発行しますか？", MsgBoxStyle.YesNo, null) == MsgBoxResult.Yes)
 			{
 				this.gosendmail(1);
 			}
@@ -976,11 +954,10 @@ namespace CYDERIX
 		/// </summary>
 		private bool chkMember(string ID, string mode)
 		{
-			string text = "";
+			string infoB = "";
 			bool result = false;
 			Module1.i_del = 0;
-			bool flag = Operators.CompareString(ID, "", false) == 0;
-			if (flag)
+			if (Operators.CompareString(ID, "", false) == 0)
 			{
 				result = false;
 				this.btnDel.Enabled = false;
@@ -994,8 +971,8 @@ namespace CYDERIX
 				Module1.SQLCmd.Parameters.Clear();
 				Module1.SQLCmd.Parameters.AddWithValue("@code", ID);
 				Module1.SQLRead = Module1.SQLCmd.ExecuteReader();
-				bool flag2 = Module1.SQLRead.Read();
-				if (!flag2)
+				bool found = Module1.SQLRead.Read();
+				if (!found)
 				{
 					result = false;
 					this.btnDel.Enabled = false;
@@ -1006,27 +983,24 @@ namespace CYDERIX
 				}
 				// Skips rows whose trimmed second column differs from ID, so the column's padding
 				// does not affect the match. If no row matches exactly, nothing is loaded.
-				while (flag2 && Operators.CompareString(Strings.Trim(Module1.SQLRead.GetString(1)), ID, false) != 0)
+				while (found && Operators.CompareString(Strings.Trim(Module1.SQLRead.GetString(1)), ID, false) != 0)
 				{
-					flag2 = Module1.SQLRead.Read();
+					found = Module1.SQLRead.Read();
 				}
-				if (flag2)
+				if (found)
 				{
-					bool flag4 = !Module1.SQLRead.IsDBNull(1);
-					if (flag4)
+					if (!Module1.SQLRead.IsDBNull(1))
 					{
 						this.Label6.Text = Strings.Trim(Module1.SQLRead.GetString(0));
-						object obj = null;
-						// Column 17 holds the delete flag. A null flag leaves obj as Nothing, and
+						object deleted = null;
+						// Column 17 holds the delete flag. A null flag leaves deleted as Nothing, and
 						// the VB comparison treats Nothing as 0, so a null flag counts as not
 						// deleted.
-						bool flag5 = !Module1.SQLRead.IsDBNull(17);
-						if (flag5)
+						if (!Module1.SQLRead.IsDBNull(17))
 						{
-							obj = Module1.SQLRead.GetValue(17);
+							deleted = Module1.SQLRead.GetValue(17);
 						}
-						bool flag6 = Operators.ConditionalCompareObjectNotEqual(obj, 0, false);
-						if (flag6)
+						if (Operators.ConditionalCompareObjectNotEqual(deleted, 0, false))
 						{
 							// A deleted member is not shown. The form is cleared and the caller
 							// can tell this case apart through Module1.i_del = 1.
@@ -1039,187 +1013,157 @@ namespace CYDERIX
 						// Module1.xkcode receives column 0, which is the same value shown in the
 						// management number label.
 						Module1.xkcode = Strings.Trim(Module1.SQLRead.GetString(0));
-						bool flag7 = !Module1.SQLRead.IsDBNull(1);
-						if (flag7)
+						if (!Module1.SQLRead.IsDBNull(1))
 						{
 							this.Label2.Text = Strings.Trim(Module1.SQLRead.GetString(1));
 						}
-						bool flag8 = !Module1.SQLRead.IsDBNull(2);
-						if (flag8)
+						if (!Module1.SQLRead.IsDBNull(2))
 						{
 							this.Edit1.Text = Strings.Trim(Module1.SQLRead.GetString(2));
 						}
-						bool flag9 = !Module1.SQLRead.IsDBNull(3);
-						if (flag9)
+						if (!Module1.SQLRead.IsDBNull(3))
 						{
 							this.Edit2.Text = Strings.Trim(Module1.SQLRead.GetString(3));
 						}
-						bool flag10 = !Module1.SQLRead.IsDBNull(4);
-						if (flag10)
+						if (!Module1.SQLRead.IsDBNull(4))
 						{
 							// Any sex value other than 0, 1 or 2 leaves every radio button
 							// unchecked.
 							int sex = Module1.SQLRead.GetInt32(4);
-							bool flag11 = sex == 0;
-							if (flag11)
+							if (sex == 0)
 							{
 								this.RadioButton1.Checked = true;
 							}
-							bool flag12 = sex == 1;
-							if (flag12)
+							if (sex == 1)
 							{
 								this.RadioButton2.Checked = true;
 							}
-							bool flag13 = sex == 2;
-							if (flag13)
+							if (sex == 2)
 							{
 								this.RadioButton3.Checked = true;
 							}
 						}
-						bool flag14 = !Module1.SQLRead.IsDBNull(5);
-						if (flag14)
+						if (!Module1.SQLRead.IsDBNull(5))
 						{
 							this.Date1.Text = Strings.Trim(Conversions.ToString(Module1.SQLRead.GetDateTime(5)));
 						}
-						bool flag15 = !Module1.SQLRead.IsDBNull(6);
-						if (flag15)
+						if (!Module1.SQLRead.IsDBNull(6))
 						{
 							this.Date2.Text = Strings.Trim(Conversions.ToString(Module1.SQLRead.GetDateTime(6)));
 						}
-						bool flag16 = !Module1.SQLRead.IsDBNull(7);
-						if (flag16)
+						if (!Module1.SQLRead.IsDBNull(7))
 						{
 							this.Mask1.Text = "〒 " + Strings.Trim(Module1.SQLRead.GetString(7));
 						}
-						bool flag17 = !Module1.SQLRead.IsDBNull(8);
-						if (flag17)
+						if (!Module1.SQLRead.IsDBNull(8))
 						{
 							this.TextBox7.Text = Strings.Trim(Module1.SQLRead.GetString(8));
 						}
-						bool flag18 = !Module1.SQLRead.IsDBNull(9);
-						if (flag18)
+						if (!Module1.SQLRead.IsDBNull(9))
 						{
 							this.TextBox9.Text = Strings.Trim(Module1.SQLRead.GetString(9));
 						}
-						bool flag19 = !Module1.SQLRead.IsDBNull(10);
-						if (flag19)
+						if (!Module1.SQLRead.IsDBNull(10))
 						{
 							this.TextBox11.Text = Strings.Trim(Module1.SQLRead.GetString(10));
 						}
-						bool flag20 = !Module1.SQLRead.IsDBNull(11);
-						if (flag20)
+						if (!Module1.SQLRead.IsDBNull(11))
 						{
 							// Column 11 is the 情報B checkbox list written by the save and delete
 							// handlers. It is parsed further down rather than shown.
-							text = Strings.Trim(Module1.SQLRead.GetString(11));
+							infoB = Strings.Trim(Module1.SQLRead.GetString(11));
 						}
-						bool flag21 = !Module1.SQLRead.IsDBNull(12);
-						if (flag21)
+						if (!Module1.SQLRead.IsDBNull(12))
 						{
 							this.TextBox13.Text = Strings.Trim(Module1.SQLRead.GetString(12));
 						}
 						// Each checkbox is ticked when its digit appears anywhere in the stored
 						// list. The six numbers are single digits, so a plain substring search is
 						// enough.
-						bool flag22 = Strings.InStr(text, "1", CompareMethod.Binary) != 0;
-						if (flag22)
+						if (Strings.InStr(infoB, "1", CompareMethod.Binary) != 0)
 						{
 							this.CheckBox1.Checked = true;
 						}
-						bool flag23 = Strings.InStr(text, "2", CompareMethod.Binary) != 0;
-						if (flag23)
+						if (Strings.InStr(infoB, "2", CompareMethod.Binary) != 0)
 						{
 							this.CheckBox2.Checked = true;
 						}
-						bool flag24 = Strings.InStr(text, "3", CompareMethod.Binary) != 0;
-						if (flag24)
+						if (Strings.InStr(infoB, "3", CompareMethod.Binary) != 0)
 						{
 							this.CheckBox3.Checked = true;
 						}
-						bool flag25 = Strings.InStr(text, "4", CompareMethod.Binary) != 0;
-						if (flag25)
+						if (Strings.InStr(infoB, "4", CompareMethod.Binary) != 0)
 						{
 							this.CheckBox4.Checked = true;
 						}
-						bool flag26 = Strings.InStr(text, "5", CompareMethod.Binary) != 0;
-						if (flag26)
+						if (Strings.InStr(infoB, "5", CompareMethod.Binary) != 0)
 						{
 							this.CheckBox5.Checked = true;
 						}
-						bool flag27 = Strings.InStr(text, "6", CompareMethod.Binary) != 0;
-						if (flag27)
+						if (Strings.InStr(infoB, "6", CompareMethod.Binary) != 0)
 						{
 							this.CheckBox6.Checked = true;
 						}
-						bool flag28 = !Module1.SQLRead.IsDBNull(13);
-						if (flag28)
+						if (!Module1.SQLRead.IsDBNull(13))
 						{
 							this.TextBox2.Text = Strings.Trim(Module1.SQLRead.GetString(13));
 						}
-						bool flag29 = !Module1.SQLRead.IsDBNull(14);
-						if (flag29)
+						if (!Module1.SQLRead.IsDBNull(14))
 						{
 							// The visit count and the points come from money-typed columns and are
 							// converted to whole numbers for display.
 							this.Label63.Text = Conversions.ToString(Convert.ToInt32(Module1.SQLRead.GetSqlMoney(14).ToDecimal()));
 						}
-						bool flag30 = !Module1.SQLRead.IsDBNull(15);
-						if (flag30)
+						if (!Module1.SQLRead.IsDBNull(15))
 						{
 							// The last visit date keeps only its first 10 characters. Year 1900
 							// marks "never visited", so the label is blanked.
 							this.Label61.Text = Strings.Mid(Strings.Trim(Conversions.ToString(Module1.SQLRead.GetDateTime(15))), 1, 10);
-							string text2 = Strings.Mid(this.Label61.Text, 1, 4);
+							string visitYear = Strings.Mid(this.Label61.Text, 1, 4);
 							// The layout decision here is based on the birth date text, not on the
 							// visit date.
-							bool flag31 = Strings.Len(this.Date1.Text) < 10;
-							if (flag31)
+							if (Strings.Len(this.Date1.Text) < 10)
 							{
-								text2 = Strings.Mid(this.Label61.Text, 1, 2);
+								visitYear = Strings.Mid(this.Label61.Text, 1, 2);
 							}
-							bool flag32 = Operators.CompareString(text2, "1900", false) == 0;
-							if (flag32)
+							if (Operators.CompareString(visitYear, "1900", false) == 0)
 							{
 								this.Label61.Text = "";
 							}
 						}
-						bool flag33 = !Module1.SQLRead.IsDBNull(16);
-						if (flag33)
+						if (!Module1.SQLRead.IsDBNull(16))
 						{
 							this.Label65.Text = Conversions.ToString(Convert.ToInt32(Module1.SQLRead.GetSqlMoney(16).ToDecimal()));
 						}
-						string text5 = Strings.Mid(this.Date1.Text, 1, 4);
-						string text6 = Strings.Mid(this.Date1.Text, 6, 2);
-						string text7 = Strings.Mid(this.Date1.Text, 9, 2);
-						bool flag34 = Strings.Len(this.Date1.Text) < 10;
-						if (flag34)
+						string birthYear = Strings.Mid(this.Date1.Text, 1, 4);
+						string birthMonth = Strings.Mid(this.Date1.Text, 6, 2);
+						string birthDay = Strings.Mid(this.Date1.Text, 9, 2);
+						if (Strings.Len(this.Date1.Text) < 10)
 						{
-							text5 = Strings.Mid(this.Date1.Text, 1, 2);
-							text6 = Strings.Mid(this.Date1.Text, 4, 2);
-							text7 = Strings.Mid(this.Date1.Text, 7, 2);
+							birthYear = Strings.Mid(this.Date1.Text, 1, 2);
+							birthMonth = Strings.Mid(this.Date1.Text, 4, 2);
+							birthDay = Strings.Mid(this.Date1.Text, 7, 2);
 						}
-						string expression = Strings.Mid(Strings.Format(DateAndTime.Now, "yyyy/MM/dd"), 1, 4);
-						string s = Strings.Mid(Strings.Format(DateAndTime.Now, "yyyy/MM/dd"), 6, 2);
-						string expression2 = Strings.Mid(Strings.Format(DateAndTime.Now, "yyyy/MM/dd"), 9, 2);
-						int num = checked((int)(Math.Round(Conversion.Val(expression + s + expression2) - Conversion.Val(text5 + text6 + text7)) / 10000.0));
+						string todayYear = Strings.Mid(Strings.Format(DateAndTime.Now, "yyyy/MM/dd"), 1, 4);
+						string todayMonth = Strings.Mid(Strings.Format(DateAndTime.Now, "yyyy/MM/dd"), 6, 2);
+						string todayDay = Strings.Mid(Strings.Format(DateAndTime.Now, "yyyy/MM/dd"), 9, 2);
+						int age = checked((int)(Math.Round(Conversion.Val(todayYear + todayMonth + todayDay) - Conversion.Val(birthYear + birthMonth + birthDay)) / 10000.0));
 						// A birth year of 1900 is the placeholder written for a blank date, so the
 						// age shows "未設定" instead of a number.
-						bool flag35 = Operators.CompareString(text5, "1900", false) == 0;
-						if (flag35)
+						if (Operators.CompareString(birthYear, "1900", false) == 0)
 						{
 							this.Label26.Text = "未設定";
 						}
 						else
 						{
-							this.Label26.Text = Strings.Trim(Conversion.Str(num));
+							this.Label26.Text = Strings.Trim(Conversion.Str(age));
 						}
 						result = true;
 						this.btnDel.Enabled = true;
 						// The delete button image is loaded from the working directory by relative
 						// file name. This applies to every Image.FromFile in this form, so those
 						// files must exist there.
-						Image image = Image.FromFile("b120.bmp");
-						this.btnDel.BackgroundImage = image;
+						this.btnDel.BackgroundImage = Image.FromFile("b120.bmp");
 						this.Button2.Text = "登録変更";
 					}
 					else
@@ -1228,24 +1172,20 @@ namespace CYDERIX
 						// Reached when the matched row has a null code column. In "set" mode the
 						// form is cleared. The delete button is enabled only if column 15 (the
 						// last visit) has a value.
-						bool flag36 = Operators.CompareString(mode, "set", false) == 0;
-						if (flag36)
+						if (Operators.CompareString(mode, "set", false) == 0)
 						{
 							this.clearDisplay();
-							bool flag37 = !Information.IsDBNull(RuntimeHelpers.GetObjectValue(Module1.SQLRead.GetValue(15)));
-							if (flag37)
+							if (!Information.IsDBNull(Module1.SQLRead.GetValue(15)))
 							{
 								this.Button2.Text = "登録変更";
 								this.btnDel.Enabled = true;
-								Image image2 = Image.FromFile("b120.bmp");
-								this.btnDel.BackgroundImage = image2;
+								this.btnDel.BackgroundImage = Image.FromFile("b120.bmp");
 							}
 						}
 						else
 						{
 							this.btnDel.Enabled = false;
-							Image image3 = Image.FromFile("b123.bmp");
-							this.btnDel.BackgroundImage = image3;
+							this.btnDel.BackgroundImage = Image.FromFile("b123.bmp");
 							this.Button2.Text = "登録実行";
 							this.Button3.Text = "閉じる";
 						}
@@ -1303,55 +1243,45 @@ namespace CYDERIX
 		/// </summary>
 		private void btnDel_Click(object sender, EventArgs e)
 		{
-			bool flag = Interaction.MsgBox("表示されている会員様の削除を行います。よろしいですか？", MsgBoxStyle.YesNo, null) == MsgBoxResult.No;
-			if (!flag)
+			if (Interaction.MsgBox("表示されている会員様の削除を行います。よろしいですか？", MsgBoxStyle.YesNo, null) != MsgBoxResult.No)
 			{
-				string text = "";
-				bool flag2 = this.CheckBox1.Checked;
-				if (flag2)
+				string infoB = "";
+				if (this.CheckBox1.Checked)
 				{
-					text = "1 ";
+					infoB = "1 ";
 				}
-				bool flag3 = this.CheckBox2.Checked;
-				if (flag3)
+				if (this.CheckBox2.Checked)
 				{
-					text += "2 ";
+					infoB += "2 ";
 				}
-				bool flag4 = this.CheckBox3.Checked;
-				if (flag4)
+				if (this.CheckBox3.Checked)
 				{
-					text += "3 ";
+					infoB += "3 ";
 				}
-				bool flag5 = this.CheckBox4.Checked;
-				if (flag5)
+				if (this.CheckBox4.Checked)
 				{
-					text += "4 ";
+					infoB += "4 ";
 				}
-				bool flag6 = this.CheckBox5.Checked;
-				if (flag6)
+				if (this.CheckBox5.Checked)
 				{
-					text += "5 ";
+					infoB += "5 ";
 				}
-				bool flag7 = this.CheckBox6.Checked;
-				if (flag7)
+				if (this.CheckBox6.Checked)
 				{
-					text += "6 ";
+					infoB += "6 ";
 				}
-				int num = 0;
-				bool flag8 = this.RadioButton1.Checked;
-				if (flag8)
+				int sex = 0;
+				if (this.RadioButton1.Checked)
 				{
-					num = 0;
+					sex = 0;
 				}
-				bool flag9 = this.RadioButton2.Checked;
-				if (flag9)
+				if (this.RadioButton2.Checked)
 				{
-					num = 1;
+					sex = 1;
 				}
-				bool flag10 = this.RadioButton3.Checked;
-				if (flag10)
+				if (this.RadioButton3.Checked)
 				{
-					num = 2;
+					sex = 2;
 				}
 				Module1.setCon();
 				// The row is matched on the management number only. The dates are written as the
@@ -1361,7 +1291,7 @@ namespace CYDERIX
 				Module1.SQLCmd.Parameters.AddWithValue("@code", Strings.Trim(Module1.K_CODE));
 				Module1.SQLCmd.Parameters.AddWithValue("@name", Strings.Trim(this.Edit1.Text));
 				Module1.SQLCmd.Parameters.AddWithValue("@kana", Strings.Trim(this.Edit2.Text));
-				Module1.SQLCmd.Parameters.AddWithValue("@sex", num);
+				Module1.SQLCmd.Parameters.AddWithValue("@sex", sex);
 				Module1.SQLCmd.Parameters.AddWithValue("@birth", Strings.Trim(this.Date1.Text));
 				Module1.SQLCmd.Parameters.AddWithValue("@joined", Strings.Trim(this.Date2.Text));
 				Module1.SQLCmd.Parameters.AddWithValue("@zip", Strings.Mid(Strings.Trim(this.Mask1.Text), 3));
@@ -1369,7 +1299,7 @@ namespace CYDERIX
 				Module1.SQLCmd.Parameters.AddWithValue("@addr2", Strings.Trim(this.TextBox9.Text));
 				Module1.SQLCmd.Parameters.AddWithValue("@mail", Strings.Trim(this.TextBox2.Text));
 				Module1.SQLCmd.Parameters.AddWithValue("@infoA", Strings.Trim(this.TextBox11.Text));
-				Module1.SQLCmd.Parameters.AddWithValue("@infoB", Strings.Trim(text));
+				Module1.SQLCmd.Parameters.AddWithValue("@infoB", Strings.Trim(infoB));
 				Module1.SQLCmd.Parameters.AddWithValue("@infoC", Strings.Trim(this.TextBox13.Text));
 				Module1.SQLCmd.Parameters.AddWithValue("@updated", Conversions.ToString(DateAndTime.Now));
 				// The label text is passed as it stands, without the 10-digit zero padding the
@@ -1419,8 +1349,7 @@ namespace CYDERIX
 		/// </summary>
 		private void Edit1_KeyDown(object sender, KeyEventArgs e)
 		{
-			bool flag = e.KeyCode == Keys.Return;
-			if (flag)
+			if (e.KeyCode == Keys.Return)
 			{
 				e.Handled = true;
 				this.Edit2.Focus();
@@ -1429,8 +1358,7 @@ namespace CYDERIX
 
 		private void Edit2_KeyDown(object sender, KeyEventArgs e)
 		{
-			bool flag = e.KeyCode == Keys.Return;
-			if (flag)
+			if (e.KeyCode == Keys.Return)
 			{
 				e.Handled = true;
 				this.Date2.Focus();
@@ -1439,8 +1367,7 @@ namespace CYDERIX
 
 		private void mask1_KeyDown(object sender, KeyEventArgs e)
 		{
-			bool flag = e.KeyCode == Keys.Return;
-			if (flag)
+			if (e.KeyCode == Keys.Return)
 			{
 				e.Handled = true;
 				// Address 1 is made multiline again before it receives focus, because its own
@@ -1452,8 +1379,7 @@ namespace CYDERIX
 
 		private void TextBox7_KeyDown(object sender, KeyEventArgs e)
 		{
-			bool flag = e.KeyCode == Keys.Return;
-			if (flag)
+			if (e.KeyCode == Keys.Return)
 			{
 				e.Handled = true;
 				// Multiline is turned off on the box being left, and the next box's KeyDown turns
@@ -1467,8 +1393,7 @@ namespace CYDERIX
 		private void TextBox9_KeyDown(object sender, KeyEventArgs e)
 		{
 			this.TextBox7.Multiline = true;
-			bool flag = e.KeyCode == Keys.Return;
-			if (flag)
+			if (e.KeyCode == Keys.Return)
 			{
 				e.Handled = true;
 				this.TextBox9.Multiline = false;
@@ -1479,8 +1404,7 @@ namespace CYDERIX
 		private void TextBox2_KeyDown(object sender, KeyEventArgs e)
 		{
 			this.TextBox2.Multiline = true;
-			bool flag = e.KeyCode == Keys.Return;
-			if (flag)
+			if (e.KeyCode == Keys.Return)
 			{
 				e.Handled = true;
 				this.TextBox2.Multiline = false;
@@ -1491,8 +1415,7 @@ namespace CYDERIX
 		private void TextBox11_KeyDown(object sender, KeyEventArgs e)
 		{
 			this.TextBox9.Multiline = true;
-			bool flag = e.KeyCode == Keys.Return;
-			if (flag)
+			if (e.KeyCode == Keys.Return)
 			{
 				e.Handled = true;
 				this.TextBox11.Multiline = false;
@@ -1503,8 +1426,7 @@ namespace CYDERIX
 		private void TextBox12_KeyDown(object sender, KeyEventArgs e)
 		{
 			this.TextBox11.Multiline = true;
-			bool flag = e.KeyCode == Keys.Return;
-			if (flag)
+			if (e.KeyCode == Keys.Return)
 			{
 				e.Handled = true;
 				this.TextBox12.Multiline = false;
@@ -1515,8 +1437,7 @@ namespace CYDERIX
 		private void TextBox13_KeyDown(object sender, KeyEventArgs e)
 		{
 			this.TextBox12.Multiline = true;
-			bool flag = e.KeyCode == Keys.Return;
-			if (flag)
+			if (e.KeyCode == Keys.Return)
 			{
 				e.Handled = true;
 				this.TextBox13.Multiline = false;
@@ -1527,8 +1448,7 @@ namespace CYDERIX
 		private void Date1_KeyDown(object sender, KeyEventArgs e)
 		{
 			this.TextBox13.Multiline = true;
-			bool flag = e.KeyCode == Keys.Return;
-			if (flag)
+			if (e.KeyCode == Keys.Return)
 			{
 				e.Handled = true;
 				this.Mask1.Focus();
@@ -1537,8 +1457,7 @@ namespace CYDERIX
 
 		private void Date2_KeyDown(object sender, KeyEventArgs e)
 		{
-			bool flag = e.KeyCode == Keys.Return;
-			if (flag)
+			if (e.KeyCode == Keys.Return)
 			{
 				e.Handled = true;
 				this.Date1.Focus();
@@ -1547,8 +1466,7 @@ namespace CYDERIX
 
 		private void listbox1_KeyDown(object sender, KeyEventArgs e)
 		{
-			bool flag = e.KeyCode == Keys.Return;
-			if (flag)
+			if (e.KeyCode == Keys.Return)
 			{
 				e.Handled = true;
 				this.Date2.Focus();
@@ -1564,16 +1482,14 @@ namespace CYDERIX
 		public object es(object s)
 		{
 			object result;
-			object obj = Information.VarType(RuntimeHelpers.GetObjectValue(s));
-			bool flag = Operators.ConditionalCompareObjectEqual(obj, 0, false);
-			if (flag)
+			object varType = Information.VarType(RuntimeHelpers.GetObjectValue(s));
+			if (Operators.ConditionalCompareObjectEqual(varType, 0, false))
 			{
 				result = "''";
 			}
 			else
 			{
-				bool flag2 = Operators.ConditionalCompareObjectEqual(obj, 1, false);
-				if (flag2)
+				if (Operators.ConditionalCompareObjectEqual(varType, 1, false))
 				{
 					result = "NULL";
 				}
@@ -1581,50 +1497,43 @@ namespace CYDERIX
 				{
 					// VarType codes 2 to 6 are the numeric and currency types, which are returned
 					// as they are.
-					bool flag3 = Conversions.ToBoolean(Operators.OrObject(Operators.OrObject(Operators.OrObject(Operators.OrObject(Operators.ConditionalCompareObjectEqual(obj, 2, false), Operators.ConditionalCompareObjectEqual(obj, 3, false)), Operators.ConditionalCompareObjectEqual(obj, 4, false)), Operators.ConditionalCompareObjectEqual(obj, 5, false)), Operators.ConditionalCompareObjectEqual(obj, 6, false)));
-					if (flag3)
+					if (Conversions.ToBoolean(Operators.OrObject(Operators.OrObject(Operators.OrObject(Operators.OrObject(Operators.ConditionalCompareObjectEqual(varType, 2, false), Operators.ConditionalCompareObjectEqual(varType, 3, false)), Operators.ConditionalCompareObjectEqual(varType, 4, false)), Operators.ConditionalCompareObjectEqual(varType, 5, false)), Operators.ConditionalCompareObjectEqual(varType, 6, false))))
 					{
 						result = RuntimeHelpers.GetObjectValue(s);
 					}
 					else
 					{
-						bool flag4 = Operators.ConditionalCompareObjectEqual(obj, 8, false);
-						if (flag4)
+						if (Operators.ConditionalCompareObjectEqual(varType, 8, false))
 						{
 							result = Strings.Replace(Conversions.ToString(s), "'", "''", 1, -1, CompareMethod.Binary);
 						}
 						else
 						{
-							bool flag5 = Operators.ConditionalCompareObjectEqual(obj, 9, false);
-							if (flag5)
+							if (Operators.ConditionalCompareObjectEqual(varType, 9, false))
 							{
 								result = RuntimeHelpers.GetObjectValue(s);
 							}
 							else
 							{
-								bool flag6 = Operators.ConditionalCompareObjectEqual(obj, 10, false);
-								if (flag6)
+								if (Operators.ConditionalCompareObjectEqual(varType, 10, false))
 								{
 									result = RuntimeHelpers.GetObjectValue(s);
 								}
 								else
 								{
-									bool flag7 = Operators.ConditionalCompareObjectEqual(obj, 11, false);
-									if (flag7)
+									if (Operators.ConditionalCompareObjectEqual(varType, 11, false))
 									{
 										result = RuntimeHelpers.GetObjectValue(s);
 									}
 									else
 									{
-										bool flag8 = Operators.ConditionalCompareObjectEqual(obj, 12, false);
-										if (flag8)
+										if (Operators.ConditionalCompareObjectEqual(varType, 12, false))
 										{
 											result = RuntimeHelpers.GetObjectValue(s);
 										}
 										else
 										{
-											bool flag9 = Operators.ConditionalCompareObjectEqual(obj, 13, false);
-											if (flag9)
+											if (Operators.ConditionalCompareObjectEqual(varType, 13, false))
 											{
 												result = RuntimeHelpers.GetObjectValue(s);
 											}
@@ -1667,28 +1576,19 @@ namespace CYDERIX
 		/// </summary>
 		private object set_me_black()
 		{
-			object result = null;
-			bool flag = Module1.body_color == 0.0;
-			if (flag)
+			if (Module1.body_color == 0.0)
 			{
 				this.Button3.Text = "";
 				this.Button1.Text = "";
 				this.Button2.Text = "";
 				this.PictureBox1.Visible = true;
-				Image image = Image.FromFile("touroku.bmp");
-				this.PictureBox1.BackgroundImage = image;
-				Image image2 = Image.FromFile("backgrand.bmp");
-				this.BackgroundImage = image2;
-				Image image3 = Image.FromFile("b040.bmp");
-				this.Button1.BackgroundImage = image3;
-				Image image4 = Image.FromFile("b010.bmp");
-				this.Button2.BackgroundImage = image4;
-				Image image5 = Image.FromFile("b090.bmp");
-				this.Button3.BackgroundImage = image5;
-				Image image6 = Image.FromFile("b030.bmp");
-				this.Button4.BackgroundImage = image6;
-				Image image7 = Image.FromFile("b123.bmp");
-				this.btnDel.BackgroundImage = image7;
+				this.PictureBox1.BackgroundImage = Image.FromFile("touroku.bmp");
+				this.BackgroundImage = Image.FromFile("backgrand.bmp");
+				this.Button1.BackgroundImage = Image.FromFile("b040.bmp");
+				this.Button2.BackgroundImage = Image.FromFile("b010.bmp");
+				this.Button3.BackgroundImage = Image.FromFile("b090.bmp");
+				this.Button4.BackgroundImage = Image.FromFile("b030.bmp");
+				this.btnDel.BackgroundImage = Image.FromFile("b123.bmp");
 				this.Button1.ForeColor = Color.Transparent;
 				this.Button2.ForeColor = Color.Transparent;
 				this.Button3.ForeColor = Color.Transparent;
@@ -1708,12 +1608,11 @@ namespace CYDERIX
 				this.Button3.Text = "閉じる";
 				this.btnDel.Text = "削除実行";
 				this.Button4.Text = "クリア";
-				Image image8 = null;
-				this.Button1.BackgroundImage = image8;
-				this.Button2.BackgroundImage = image8;
-				this.Button3.BackgroundImage = image8;
-				this.Button4.BackgroundImage = image8;
-				this.btnDel.BackgroundImage = image8;
+				this.Button1.BackgroundImage = null;
+				this.Button2.BackgroundImage = null;
+				this.Button3.BackgroundImage = null;
+				this.Button4.BackgroundImage = null;
+				this.btnDel.BackgroundImage = null;
 				// body_color is rounded to an index. It must stay within the bounds of the colour
 				// tables, which Button3_MouseDown keeps at max_body_color or below.
 				this.BackColor = (Color)(Module1.fbc[checked((int)Math.Round(Module1.body_color))] ?? Color.Empty);
@@ -1776,7 +1675,7 @@ namespace CYDERIX
 				this.CheckBox5.ForeColor = (Color)(Module1.ctlfc[checked((int)Math.Round(Module1.body_color))] ?? Color.Empty);
 				this.CheckBox6.ForeColor = (Color)(Module1.ctlfc[checked((int)Math.Round(Module1.body_color))] ?? Color.Empty);
 			}
-			return result;
+			return null;
 		}
 
 		/// <summary>
@@ -1785,8 +1684,7 @@ namespace CYDERIX
 		/// </summary>
 		private void Button3_MouseEnter(object sender, EventArgs e)
 		{
-			bool flag = Module1.body_color != 0.0;
-			if (!flag)
+			if (Module1.body_color == 0.0)
 			{
 				Image image = Image.FromFile("b091.bmp");
 				this.Button3.BackgroundImage?.Dispose();
@@ -1796,8 +1694,7 @@ namespace CYDERIX
 
 		private void Button3_MouseLeave(object sender, EventArgs e)
 		{
-			bool flag = Module1.body_color != 0.0;
-			if (!flag)
+			if (Module1.body_color == 0.0)
 			{
 				Image image = Image.FromFile("b090.bmp");
 				this.Button3.BackgroundImage?.Dispose();
@@ -1807,8 +1704,7 @@ namespace CYDERIX
 
 		private void Button2_MouseEnter(object sender, EventArgs e)
 		{
-			bool flag = Module1.body_color != 0.0;
-			if (!flag)
+			if (Module1.body_color == 0.0)
 			{
 				Image image = Image.FromFile("b011.bmp");
 				this.Button2.BackgroundImage?.Dispose();
@@ -1818,8 +1714,7 @@ namespace CYDERIX
 
 		private void Button2_MouseLeave(object sender, EventArgs e)
 		{
-			bool flag = Module1.body_color != 0.0;
-			if (!flag)
+			if (Module1.body_color == 0.0)
 			{
 				Image image = Image.FromFile("b010.bmp");
 				this.Button2.BackgroundImage?.Dispose();
@@ -1829,8 +1724,7 @@ namespace CYDERIX
 
 		private void Button1_MouseEnter(object sender, EventArgs e)
 		{
-			bool flag = Module1.body_color != 0.0;
-			if (!flag)
+			if (Module1.body_color == 0.0)
 			{
 				Image image = Image.FromFile("b041.bmp");
 				this.Button1.BackgroundImage?.Dispose();
@@ -1840,8 +1734,7 @@ namespace CYDERIX
 
 		private void Button1_MouseLeave(object sender, EventArgs e)
 		{
-			bool flag = Module1.body_color != 0.0;
-			if (!flag)
+			if (Module1.body_color == 0.0)
 			{
 				Image image = Image.FromFile("b040.bmp");
 				this.Button1.BackgroundImage?.Dispose();
@@ -1851,8 +1744,7 @@ namespace CYDERIX
 
 		private void Button4_MouseEnter(object sender, EventArgs e)
 		{
-			bool flag = Module1.body_color != 0.0;
-			if (!flag)
+			if (Module1.body_color == 0.0)
 			{
 				Image image = Image.FromFile("b031.bmp");
 				this.Button4.BackgroundImage?.Dispose();
@@ -1862,8 +1754,7 @@ namespace CYDERIX
 
 		private void Button4_MouseLeave(object sender, EventArgs e)
 		{
-			bool flag = Module1.body_color != 0.0;
-			if (!flag)
+			if (Module1.body_color == 0.0)
 			{
 				Image image = Image.FromFile("b030.bmp");
 				this.Button4.BackgroundImage?.Dispose();
@@ -1877,11 +1768,9 @@ namespace CYDERIX
 		/// </summary>
 		private void btnDel_MouseEnter(object sender, EventArgs e)
 		{
-			bool flag = Module1.body_color != 0.0;
-			if (!flag)
+			if (Module1.body_color == 0.0)
 			{
-				bool enabled = this.btnDel.Enabled;
-				if (enabled)
+				if (this.btnDel.Enabled)
 				{
 					Image image = Image.FromFile("b121.bmp");
 					this.btnDel.BackgroundImage?.Dispose();
@@ -1889,20 +1778,18 @@ namespace CYDERIX
 				}
 				else
 				{
-					Image image2 = Image.FromFile("b123.bmp");
+					Image image = Image.FromFile("b123.bmp");
 					this.btnDel.BackgroundImage?.Dispose();
-					this.btnDel.BackgroundImage = image2;
+					this.btnDel.BackgroundImage = image;
 				}
 			}
 		}
 
 		private void btnDel_MouseLeave(object sender, EventArgs e)
 		{
-			bool flag = Module1.body_color != 0.0;
-			if (!flag)
+			if (Module1.body_color == 0.0)
 			{
-				bool enabled = this.btnDel.Enabled;
-				if (enabled)
+				if (this.btnDel.Enabled)
 				{
 					Image image = Image.FromFile("b120.bmp");
 					this.btnDel.BackgroundImage?.Dispose();
@@ -1910,9 +1797,9 @@ namespace CYDERIX
 				}
 				else
 				{
-					Image image2 = Image.FromFile("b123.bmp");
+					Image image = Image.FromFile("b123.bmp");
 					this.btnDel.BackgroundImage?.Dispose();
-					this.btnDel.BackgroundImage = image2;
+					this.btnDel.BackgroundImage = image;
 				}
 			}
 		}
@@ -1923,12 +1810,10 @@ namespace CYDERIX
 		/// </summary>
 		private void Button3_MouseDown(object sender, MouseEventArgs e)
 		{
-			bool flag = e.Button == MouseButtons.Right;
-			if (flag)
+			if (e.Button == MouseButtons.Right)
 			{
 				Module1.body_color += 1.0;
-				bool flag2 = Module1.body_color > Module1.max_body_color;
-				if (flag2)
+				if (Module1.body_color > Module1.max_body_color)
 				{
 					Module1.body_color = 0.0;
 				}
@@ -1938,8 +1823,7 @@ namespace CYDERIX
 
 		private void Button1_GotFocus(object sender, EventArgs e)
 		{
-			bool flag = Module1.body_color != 0.0;
-			if (!flag)
+			if (Module1.body_color == 0.0)
 			{
 				Image image = Image.FromFile("b041.bmp");
 				this.Button1.BackgroundImage?.Dispose();
@@ -1949,8 +1833,7 @@ namespace CYDERIX
 
 		private void Button1_LostFocus(object sender, EventArgs e)
 		{
-			bool flag = Module1.body_color != 0.0;
-			if (!flag)
+			if (Module1.body_color == 0.0)
 			{
 				Image image = Image.FromFile("b040.bmp");
 				this.Button1.BackgroundImage?.Dispose();
@@ -1960,8 +1843,7 @@ namespace CYDERIX
 
 		private void Button2_GotFocus(object sender, EventArgs e)
 		{
-			bool flag = Module1.body_color != 0.0;
-			if (!flag)
+			if (Module1.body_color == 0.0)
 			{
 				Image image = Image.FromFile("b011.bmp");
 				this.Button2.BackgroundImage?.Dispose();
@@ -1971,8 +1853,7 @@ namespace CYDERIX
 
 		private void Button2_LostFocus(object sender, EventArgs e)
 		{
-			bool flag = Module1.body_color != 0.0;
-			if (!flag)
+			if (Module1.body_color == 0.0)
 			{
 				Image image = Image.FromFile("b010.bmp");
 				this.Button2.BackgroundImage?.Dispose();
@@ -1982,8 +1863,7 @@ namespace CYDERIX
 
 		private void Button3_GotFocus(object sender, EventArgs e)
 		{
-			bool flag = Module1.body_color != 0.0;
-			if (!flag)
+			if (Module1.body_color == 0.0)
 			{
 				Image image = Image.FromFile("b091.bmp");
 				this.Button3.BackgroundImage?.Dispose();
@@ -1993,8 +1873,7 @@ namespace CYDERIX
 
 		private void Button3_LostFocus(object sender, EventArgs e)
 		{
-			bool flag = Module1.body_color != 0.0;
-			if (!flag)
+			if (Module1.body_color == 0.0)
 			{
 				Image image = Image.FromFile("b090.bmp");
 				this.Button3.BackgroundImage?.Dispose();
@@ -2004,8 +1883,7 @@ namespace CYDERIX
 
 		private void Button4_GotFocus(object sender, EventArgs e)
 		{
-			bool flag = Module1.body_color != 0.0;
-			if (!flag)
+			if (Module1.body_color == 0.0)
 			{
 				Image image = Image.FromFile("b031.bmp");
 				this.Button4.BackgroundImage?.Dispose();
@@ -2015,8 +1893,7 @@ namespace CYDERIX
 
 		private void Button4_LostFocus(object sender, EventArgs e)
 		{
-			bool flag = Module1.body_color != 0.0;
-			if (!flag)
+			if (Module1.body_color == 0.0)
 			{
 				Image image = Image.FromFile("b030.bmp");
 				this.Button4.BackgroundImage?.Dispose();
@@ -2033,14 +1910,12 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Edit1 != null;
-				if (flag)
+				if (this._Edit1 != null)
 				{
 					this._Edit1.KeyDown -= this.Edit1_KeyDown;
 				}
 				this._Edit1 = value;
-				bool flag2 = this._Edit1 != null;
-				if (flag2)
+				if (this._Edit1 != null)
 				{
 					this._Edit1.KeyDown += this.Edit1_KeyDown;
 				}
@@ -2061,14 +1936,12 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Furigana != null;
-				if (flag)
+				if (this._Furigana != null)
 				{
 					this._Furigana.ResultString -= this.Furigana_ResultString;
 				}
 				this._Furigana = value;
-				bool flag2 = this._Furigana != null;
-				if (flag2)
+				if (this._Furigana != null)
 				{
 					this._Furigana.ResultString += this.Furigana_ResultString;
 				}
@@ -2084,14 +1957,12 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Edit2 != null;
-				if (flag)
+				if (this._Edit2 != null)
 				{
 					this._Edit2.KeyDown -= this.Edit2_KeyDown;
 				}
 				this._Edit2 = value;
-				bool flag2 = this._Edit2 != null;
-				if (flag2)
+				if (this._Edit2 != null)
 				{
 					this._Edit2.KeyDown += this.Edit2_KeyDown;
 				}
@@ -2107,15 +1978,13 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Mask1 != null;
-				if (flag)
+				if (this._Mask1 != null)
 				{
 					this._Mask1.KeyDown -= this.mask1_KeyDown;
 					this._Mask1.LostFocus -= this.Mask1_LostFocus;
 				}
 				this._Mask1 = value;
-				bool flag2 = this._Mask1 != null;
-				if (flag2)
+				if (this._Mask1 != null)
 				{
 					this._Mask1.KeyDown += this.mask1_KeyDown;
 					this._Mask1.LostFocus += this.Mask1_LostFocus;
@@ -2132,14 +2001,12 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Date2 != null;
-				if (flag)
+				if (this._Date2 != null)
 				{
 					this._Date2.KeyDown -= this.Date2_KeyDown;
 				}
 				this._Date2 = value;
-				bool flag2 = this._Date2 != null;
-				if (flag2)
+				if (this._Date2 != null)
 				{
 					this._Date2.KeyDown += this.Date2_KeyDown;
 				}
@@ -2155,15 +2022,13 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Date1 != null;
-				if (flag)
+				if (this._Date1 != null)
 				{
 					this._Date1.KeyDown -= this.Date1_KeyDown;
 					this._Date1.LostFocus -= this.Date1_LostFocus;
 				}
 				this._Date1 = value;
-				bool flag2 = this._Date1 != null;
-				if (flag2)
+				if (this._Date1 != null)
 				{
 					this._Date1.KeyDown += this.Date1_KeyDown;
 					this._Date1.LostFocus += this.Date1_LostFocus;
@@ -2180,8 +2045,7 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Button1 != null;
-				if (flag)
+				if (this._Button1 != null)
 				{
 					this._Button1.LostFocus -= this.Button1_LostFocus;
 					this._Button1.GotFocus -= this.Button1_GotFocus;
@@ -2190,8 +2054,7 @@ namespace CYDERIX
 					this._Button1.Click -= this.Button1_Click;
 				}
 				this._Button1 = value;
-				bool flag2 = this._Button1 != null;
-				if (flag2)
+				if (this._Button1 != null)
 				{
 					this._Button1.LostFocus += this.Button1_LostFocus;
 					this._Button1.GotFocus += this.Button1_GotFocus;
@@ -2211,8 +2074,7 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Button2 != null;
-				if (flag)
+				if (this._Button2 != null)
 				{
 					this._Button2.LostFocus -= this.Button2_LostFocus;
 					this._Button2.GotFocus -= this.Button2_GotFocus;
@@ -2221,8 +2083,7 @@ namespace CYDERIX
 					this._Button2.Click -= this.Button2_Click;
 				}
 				this._Button2 = value;
-				bool flag2 = this._Button2 != null;
-				if (flag2)
+				if (this._Button2 != null)
 				{
 					this._Button2.LostFocus += this.Button2_LostFocus;
 					this._Button2.GotFocus += this.Button2_GotFocus;
@@ -2242,8 +2103,7 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Button3 != null;
-				if (flag)
+				if (this._Button3 != null)
 				{
 					this._Button3.Click -= this.Button3_Click;
 					this._Button3.MouseDown -= this.Button3_MouseDown;
@@ -2253,8 +2113,7 @@ namespace CYDERIX
 					this._Button3.MouseEnter -= this.Button3_MouseEnter;
 				}
 				this._Button3 = value;
-				bool flag2 = this._Button3 != null;
-				if (flag2)
+				if (this._Button3 != null)
 				{
 					this._Button3.Click += this.Button3_Click;
 					this._Button3.MouseDown += this.Button3_MouseDown;
@@ -2275,16 +2134,14 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._btnDel != null;
-				if (flag)
+				if (this._btnDel != null)
 				{
 					this._btnDel.MouseLeave -= this.btnDel_MouseLeave;
 					this._btnDel.MouseEnter -= this.btnDel_MouseEnter;
 					this._btnDel.Click -= this.btnDel_Click;
 				}
 				this._btnDel = value;
-				bool flag2 = this._btnDel != null;
-				if (flag2)
+				if (this._btnDel != null)
 				{
 					this._btnDel.MouseLeave += this.btnDel_MouseLeave;
 					this._btnDel.MouseEnter += this.btnDel_MouseEnter;
@@ -2302,8 +2159,7 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Button4 != null;
-				if (flag)
+				if (this._Button4 != null)
 				{
 					this._Button4.LostFocus -= this.Button4_LostFocus;
 					this._Button4.GotFocus -= this.Button4_GotFocus;
@@ -2312,8 +2168,7 @@ namespace CYDERIX
 					this._Button4.MouseEnter -= this.Button4_MouseEnter;
 				}
 				this._Button4 = value;
-				bool flag2 = this._Button4 != null;
-				if (flag2)
+				if (this._Button4 != null)
 				{
 					this._Button4.LostFocus += this.Button4_LostFocus;
 					this._Button4.GotFocus += this.Button4_GotFocus;
@@ -2333,13 +2188,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label66 != null;
-				if (flag)
+				if (this._Label66 != null)
 				{
 				}
 				this._Label66 = value;
-				bool flag2 = this._Label66 != null;
-				if (flag2)
+				if (this._Label66 != null)
 				{
 				}
 			}
@@ -2354,13 +2207,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label1 != null;
-				if (flag)
+				if (this._Label1 != null)
 				{
 				}
 				this._Label1 = value;
-				bool flag2 = this._Label1 != null;
-				if (flag2)
+				if (this._Label1 != null)
 				{
 				}
 			}
@@ -2375,13 +2226,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label3 != null;
-				if (flag)
+				if (this._Label3 != null)
 				{
 				}
 				this._Label3 = value;
-				bool flag2 = this._Label3 != null;
-				if (flag2)
+				if (this._Label3 != null)
 				{
 				}
 			}
@@ -2396,13 +2245,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label6 != null;
-				if (flag)
+				if (this._Label6 != null)
 				{
 				}
 				this._Label6 = value;
-				bool flag2 = this._Label6 != null;
-				if (flag2)
+				if (this._Label6 != null)
 				{
 				}
 			}
@@ -2417,13 +2264,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label8 != null;
-				if (flag)
+				if (this._Label8 != null)
 				{
 				}
 				this._Label8 = value;
-				bool flag2 = this._Label8 != null;
-				if (flag2)
+				if (this._Label8 != null)
 				{
 				}
 			}
@@ -2438,13 +2283,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label11 != null;
-				if (flag)
+				if (this._Label11 != null)
 				{
 				}
 				this._Label11 = value;
-				bool flag2 = this._Label11 != null;
-				if (flag2)
+				if (this._Label11 != null)
 				{
 				}
 			}
@@ -2459,13 +2302,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label14 != null;
-				if (flag)
+				if (this._Label14 != null)
 				{
 				}
 				this._Label14 = value;
-				bool flag2 = this._Label14 != null;
-				if (flag2)
+				if (this._Label14 != null)
 				{
 				}
 			}
@@ -2480,13 +2321,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label48 != null;
-				if (flag)
+				if (this._Label48 != null)
 				{
 				}
 				this._Label48 = value;
-				bool flag2 = this._Label48 != null;
-				if (flag2)
+				if (this._Label48 != null)
 				{
 				}
 			}
@@ -2501,13 +2340,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label51 != null;
-				if (flag)
+				if (this._Label51 != null)
 				{
 				}
 				this._Label51 = value;
-				bool flag2 = this._Label51 != null;
-				if (flag2)
+				if (this._Label51 != null)
 				{
 				}
 			}
@@ -2522,14 +2359,12 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label17 != null;
-				if (flag)
+				if (this._Label17 != null)
 				{
 					this._Label17.Click -= this.Label17_Click;
 				}
 				this._Label17 = value;
-				bool flag2 = this._Label17 != null;
-				if (flag2)
+				if (this._Label17 != null)
 				{
 					this._Label17.Click += this.Label17_Click;
 				}
@@ -2545,13 +2380,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label20 != null;
-				if (flag)
+				if (this._Label20 != null)
 				{
 				}
 				this._Label20 = value;
-				bool flag2 = this._Label20 != null;
-				if (flag2)
+				if (this._Label20 != null)
 				{
 				}
 			}
@@ -2566,14 +2399,12 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label23 != null;
-				if (flag)
+				if (this._Label23 != null)
 				{
 					this._Label23.Click -= this.Label23_Click;
 				}
 				this._Label23 = value;
-				bool flag2 = this._Label23 != null;
-				if (flag2)
+				if (this._Label23 != null)
 				{
 					this._Label23.Click += this.Label23_Click;
 				}
@@ -2589,13 +2420,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label26 != null;
-				if (flag)
+				if (this._Label26 != null)
 				{
 				}
 				this._Label26 = value;
-				bool flag2 = this._Label26 != null;
-				if (flag2)
+				if (this._Label26 != null)
 				{
 				}
 			}
@@ -2610,13 +2439,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label27 != null;
-				if (flag)
+				if (this._Label27 != null)
 				{
 				}
 				this._Label27 = value;
-				bool flag2 = this._Label27 != null;
-				if (flag2)
+				if (this._Label27 != null)
 				{
 				}
 			}
@@ -2631,14 +2458,12 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._TextBox7 != null;
-				if (flag)
+				if (this._TextBox7 != null)
 				{
 					this._TextBox7.KeyDown -= this.TextBox7_KeyDown;
 				}
 				this._TextBox7 = value;
-				bool flag2 = this._TextBox7 != null;
-				if (flag2)
+				if (this._TextBox7 != null)
 				{
 					this._TextBox7.KeyDown += this.TextBox7_KeyDown;
 				}
@@ -2654,13 +2479,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label32 != null;
-				if (flag)
+				if (this._Label32 != null)
 				{
 				}
 				this._Label32 = value;
-				bool flag2 = this._Label32 != null;
-				if (flag2)
+				if (this._Label32 != null)
 				{
 				}
 			}
@@ -2675,13 +2498,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label34 != null;
-				if (flag)
+				if (this._Label34 != null)
 				{
 				}
 				this._Label34 = value;
-				bool flag2 = this._Label34 != null;
-				if (flag2)
+				if (this._Label34 != null)
 				{
 				}
 			}
@@ -2696,14 +2517,12 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._TextBox9 != null;
-				if (flag)
+				if (this._TextBox9 != null)
 				{
 					this._TextBox9.KeyDown -= this.TextBox9_KeyDown;
 				}
 				this._TextBox9 = value;
-				bool flag2 = this._TextBox9 != null;
-				if (flag2)
+				if (this._TextBox9 != null)
 				{
 					this._TextBox9.KeyDown += this.TextBox9_KeyDown;
 				}
@@ -2719,13 +2538,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label39 != null;
-				if (flag)
+				if (this._Label39 != null)
 				{
 				}
 				this._Label39 = value;
-				bool flag2 = this._Label39 != null;
-				if (flag2)
+				if (this._Label39 != null)
 				{
 				}
 			}
@@ -2740,14 +2557,12 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._TextBox11 != null;
-				if (flag)
+				if (this._TextBox11 != null)
 				{
 					this._TextBox11.KeyDown -= this.TextBox11_KeyDown;
 				}
 				this._TextBox11 = value;
-				bool flag2 = this._TextBox11 != null;
-				if (flag2)
+				if (this._TextBox11 != null)
 				{
 					this._TextBox11.KeyDown += this.TextBox11_KeyDown;
 				}
@@ -2763,14 +2578,12 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._TextBox12 != null;
-				if (flag)
+				if (this._TextBox12 != null)
 				{
 					this._TextBox12.KeyDown -= this.TextBox12_KeyDown;
 				}
 				this._TextBox12 = value;
-				bool flag2 = this._TextBox12 != null;
-				if (flag2)
+				if (this._TextBox12 != null)
 				{
 					this._TextBox12.KeyDown += this.TextBox12_KeyDown;
 				}
@@ -2786,14 +2599,12 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._TextBox13 != null;
-				if (flag)
+				if (this._TextBox13 != null)
 				{
 					this._TextBox13.KeyDown -= this.TextBox13_KeyDown;
 				}
 				this._TextBox13 = value;
-				bool flag2 = this._TextBox13 != null;
-				if (flag2)
+				if (this._TextBox13 != null)
 				{
 					this._TextBox13.KeyDown += this.TextBox13_KeyDown;
 				}
@@ -2809,13 +2620,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label52 != null;
-				if (flag)
+				if (this._Label52 != null)
 				{
 				}
 				this._Label52 = value;
-				bool flag2 = this._Label52 != null;
-				if (flag2)
+				if (this._Label52 != null)
 				{
 				}
 			}
@@ -2830,13 +2639,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label61 != null;
-				if (flag)
+				if (this._Label61 != null)
 				{
 				}
 				this._Label61 = value;
-				bool flag2 = this._Label61 != null;
-				if (flag2)
+				if (this._Label61 != null)
 				{
 				}
 			}
@@ -2851,13 +2658,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label63 != null;
-				if (flag)
+				if (this._Label63 != null)
 				{
 				}
 				this._Label63 = value;
-				bool flag2 = this._Label63 != null;
-				if (flag2)
+				if (this._Label63 != null)
 				{
 				}
 			}
@@ -2872,13 +2677,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label65 != null;
-				if (flag)
+				if (this._Label65 != null)
 				{
 				}
 				this._Label65 = value;
-				bool flag2 = this._Label65 != null;
-				if (flag2)
+				if (this._Label65 != null)
 				{
 				}
 			}
@@ -2893,13 +2696,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label73 != null;
-				if (flag)
+				if (this._Label73 != null)
 				{
 				}
 				this._Label73 = value;
-				bool flag2 = this._Label73 != null;
-				if (flag2)
+				if (this._Label73 != null)
 				{
 				}
 			}
@@ -2914,14 +2715,12 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._TextBox2 != null;
-				if (flag)
+				if (this._TextBox2 != null)
 				{
 					this._TextBox2.KeyDown -= this.TextBox2_KeyDown;
 				}
 				this._TextBox2 = value;
-				bool flag2 = this._TextBox2 != null;
-				if (flag2)
+				if (this._TextBox2 != null)
 				{
 					this._TextBox2.KeyDown += this.TextBox2_KeyDown;
 				}
@@ -2937,13 +2736,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._PictureBox1 != null;
-				if (flag)
+				if (this._PictureBox1 != null)
 				{
 				}
 				this._PictureBox1 = value;
-				bool flag2 = this._PictureBox1 != null;
-				if (flag2)
+				if (this._PictureBox1 != null)
 				{
 				}
 			}
@@ -2958,13 +2755,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._Label2 != null;
-				if (flag)
+				if (this._Label2 != null)
 				{
 				}
 				this._Label2 = value;
-				bool flag2 = this._Label2 != null;
-				if (flag2)
+				if (this._Label2 != null)
 				{
 				}
 			}
@@ -2979,13 +2774,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._CheckBox2 != null;
-				if (flag)
+				if (this._CheckBox2 != null)
 				{
 				}
 				this._CheckBox2 = value;
-				bool flag2 = this._CheckBox2 != null;
-				if (flag2)
+				if (this._CheckBox2 != null)
 				{
 				}
 			}
@@ -3000,13 +2793,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._CheckBox1 != null;
-				if (flag)
+				if (this._CheckBox1 != null)
 				{
 				}
 				this._CheckBox1 = value;
-				bool flag2 = this._CheckBox1 != null;
-				if (flag2)
+				if (this._CheckBox1 != null)
 				{
 				}
 			}
@@ -3021,13 +2812,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._CheckBox3 != null;
-				if (flag)
+				if (this._CheckBox3 != null)
 				{
 				}
 				this._CheckBox3 = value;
-				bool flag2 = this._CheckBox3 != null;
-				if (flag2)
+				if (this._CheckBox3 != null)
 				{
 				}
 			}
@@ -3042,13 +2831,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._CheckBox4 != null;
-				if (flag)
+				if (this._CheckBox4 != null)
 				{
 				}
 				this._CheckBox4 = value;
-				bool flag2 = this._CheckBox4 != null;
-				if (flag2)
+				if (this._CheckBox4 != null)
 				{
 				}
 			}
@@ -3063,13 +2850,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._CheckBox5 != null;
-				if (flag)
+				if (this._CheckBox5 != null)
 				{
 				}
 				this._CheckBox5 = value;
-				bool flag2 = this._CheckBox5 != null;
-				if (flag2)
+				if (this._CheckBox5 != null)
 				{
 				}
 			}
@@ -3084,13 +2869,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._CheckBox6 != null;
-				if (flag)
+				if (this._CheckBox6 != null)
 				{
 				}
 				this._CheckBox6 = value;
-				bool flag2 = this._CheckBox6 != null;
-				if (flag2)
+				if (this._CheckBox6 != null)
 				{
 				}
 			}
@@ -3105,13 +2888,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._RadioButton1 != null;
-				if (flag)
+				if (this._RadioButton1 != null)
 				{
 				}
 				this._RadioButton1 = value;
-				bool flag2 = this._RadioButton1 != null;
-				if (flag2)
+				if (this._RadioButton1 != null)
 				{
 				}
 			}
@@ -3126,13 +2907,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._RadioButton2 != null;
-				if (flag)
+				if (this._RadioButton2 != null)
 				{
 				}
 				this._RadioButton2 = value;
-				bool flag2 = this._RadioButton2 != null;
-				if (flag2)
+				if (this._RadioButton2 != null)
 				{
 				}
 			}
@@ -3147,13 +2926,11 @@ namespace CYDERIX
 			[MethodImpl(MethodImplOptions.Synchronized)]
 			set
 			{
-				bool flag = this._RadioButton3 != null;
-				if (flag)
+				if (this._RadioButton3 != null)
 				{
 				}
 				this._RadioButton3 = value;
-				bool flag2 = this._RadioButton3 != null;
-				if (flag2)
+				if (this._RadioButton3 != null)
 				{
 				}
 			}
