@@ -4,7 +4,6 @@ using System.Diagnostics;
 using System.Drawing;
 using System.Runtime.CompilerServices;
 using System.Windows.Forms;
-using System.Data.SqlTypes;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using FENNOVO;
@@ -432,9 +431,9 @@ namespace FENNOVO
 			checked
 			{
 				FileSystem.FileOpen(1, "..\\..\\VELRERO_SHOPPERS_member_input\\bin\\color_set.txt", OpenMode.Input);
-				string Expression = null;
-				FileSystem.Input(1, ref Expression);
-				Module1.body_color = (int)Math.Round(Conversion.Val(Expression));
+				string data = null;
+				FileSystem.Input(1, ref data);
+				Module1.body_color = (int)Math.Round(Conversion.Val(data));
 				color_set.screen_color_set();
 				FileSystem.FileClose();
 				set_me_nomal();
@@ -471,205 +470,45 @@ namespace FENNOVO
 				Button5.Text = "";
 				Button2.Text = "";
 				Button4.Text = "";
-				Image image = Image.FromFile("menu.bmp");
-				PictureBox1.BackgroundImage = image;
-				Image backGroundImageFileName = Image.FromFile("backgrand.bmp");
-				BackgroundImage = backGroundImageFileName;
+				PictureBox1.BackgroundImage = Image.FromFile("menu.bmp");
+				BackgroundImage = Image.FromFile("backgrand.bmp");
 				PictureBox1.Visible = true;
-				Image btn3ImageFileName = Image.FromFile("m010.bmp");
-				Button3.BackgroundImage = btn3ImageFileName;
-				Image btn2ImageFileName = Image.FromFile("m050.bmp");
-				Button2.BackgroundImage = btn2ImageFileName;
-				Image btn1ImageFileName = Image.FromFile("m030.bmp");
-				Button1.BackgroundImage = btn1ImageFileName;
-				Image btn4ImageFileName = Image.FromFile("m040.bmp");
-				Button4.BackgroundImage = btn4ImageFileName;
-				Image btn5ImageFileName = Image.FromFile("m060.bmp");
-				Button5.BackgroundImage = btn5ImageFileName;
-				Image btn6ImageFileName = Image.FromFile("m020.bmp");
-				Button6.BackgroundImage = btn6ImageFileName;
+				Button3.BackgroundImage = Image.FromFile("m010.bmp");
+				Button2.BackgroundImage = Image.FromFile("m050.bmp");
+				Button1.BackgroundImage = Image.FromFile("m030.bmp");
+				Button4.BackgroundImage = Image.FromFile("m040.bmp");
+				Button5.BackgroundImage = Image.FromFile("m060.bmp");
+				Button6.BackgroundImage = Image.FromFile("m020.bmp");
 				return null;
 			}
 			PictureBox1.Visible = false;
-			Image image4;
-			Button1.BackgroundImage = (image4 = null);
-			Button2.BackgroundImage = image4;
-			Button3.BackgroundImage = image4;
-			Button4.BackgroundImage = image4;
-			Button5.BackgroundImage = image4;
-			Button6.BackgroundImage = image4;
+			Button1.BackgroundImage = null;
+			Button2.BackgroundImage = null;
+			Button3.BackgroundImage = null;
+			Button4.BackgroundImage = null;
+			Button5.BackgroundImage = null;
+			Button6.BackgroundImage = null;
 			Button6.Text = "Ｅメール";
 			Button3.Text = "ポイント\r\n発行";
 			Button1.Text = "顧客登録";
 			Button5.Text = "システム\r\n設定";
 			Button2.Text = "顧客検索";
 			Button4.Text = "閉じる";
-			object value;
-			if (Module1.fbc[Module1.body_color] != null)
-			{
-				object objectValue = RuntimeHelpers.GetObjectValue(Module1.fbc[Module1.body_color]);
-				value = (Color)objectValue;
-			}
-			else
-			{
-				object objectValue2 = RuntimeHelpers.GetObjectValue(Activator.CreateInstance(typeof(Color)));
-				value = (Color)objectValue2;
-			}
-			BackColor = (Color)value;
-			if (Module1.ctlbc[Module1.body_color] != null)
-			{
-				object objectValue3 = RuntimeHelpers.GetObjectValue(Module1.ctlbc[Module1.body_color]);
-				value = (Color)objectValue3;
-			}
-			else
-			{
-				object objectValue4 = RuntimeHelpers.GetObjectValue(Activator.CreateInstance(typeof(Color)));
-				value = (Color)objectValue4;
-			}
-			Label1.BackColor = (Color)value;
-			if (Module1.ctlfc[Module1.body_color] != null)
-			{
-				object objectValue5 = RuntimeHelpers.GetObjectValue(Module1.ctlfc[Module1.body_color]);
-				value = (Color)objectValue5;
-			}
-			else
-			{
-				object objectValue6 = RuntimeHelpers.GetObjectValue(Activator.CreateInstance(typeof(Color)));
-				value = (Color)objectValue6;
-			}
-			Label1.ForeColor = (Color)value;
-			if (Module1.ctlbc[Module1.body_color] != null)
-			{
-				object objectValue7 = RuntimeHelpers.GetObjectValue(Module1.ctlbc[Module1.body_color]);
-				value = (Color)objectValue7;
-			}
-			else
-			{
-				object objectValue8 = RuntimeHelpers.GetObjectValue(Activator.CreateInstance(typeof(Color)));
-				value = (Color)objectValue8;
-			}
-			Button1.BackColor = (Color)value;
-			if (Module1.ctlfc[Module1.body_color] != null)
-			{
-				object objectValue9 = RuntimeHelpers.GetObjectValue(Module1.ctlfc[Module1.body_color]);
-				value = (Color)objectValue9;
-			}
-			else
-			{
-				object objectValue10 = RuntimeHelpers.GetObjectValue(Activator.CreateInstance(typeof(Color)));
-				value = (Color)objectValue10;
-			}
-			Button1.ForeColor = (Color)value;
-			if (Module1.ctlbc[Module1.body_color] != null)
-			{
-				object objectValue11 = RuntimeHelpers.GetObjectValue(Module1.ctlbc[Module1.body_color]);
-				value = (Color)objectValue11;
-			}
-			else
-			{
-				object objectValue12 = RuntimeHelpers.GetObjectValue(Activator.CreateInstance(typeof(Color)));
-				value = (Color)objectValue12;
-			}
-			Button2.BackColor = (Color)value;
-			if (Module1.ctlfc[Module1.body_color] != null)
-			{
-				object objectValue13 = RuntimeHelpers.GetObjectValue(Module1.ctlfc[Module1.body_color]);
-				value = (Color)objectValue13;
-			}
-			else
-			{
-				object objectValue14 = RuntimeHelpers.GetObjectValue(Activator.CreateInstance(typeof(Color)));
-				value = (Color)objectValue14;
-			}
-			Button2.ForeColor = (Color)value;
-			if (Module1.ctlbc[Module1.body_color] != null)
-			{
-				object objectValue15 = RuntimeHelpers.GetObjectValue(Module1.ctlbc[Module1.body_color]);
-				value = (Color)objectValue15;
-			}
-			else
-			{
-				object objectValue16 = RuntimeHelpers.GetObjectValue(Activator.CreateInstance(typeof(Color)));
-				value = (Color)objectValue16;
-			}
-			Button3.BackColor = (Color)value;
-			if (Module1.ctlfc[Module1.body_color] != null)
-			{
-				object objectValue17 = RuntimeHelpers.GetObjectValue(Module1.ctlfc[Module1.body_color]);
-				value = (Color)objectValue17;
-			}
-			else
-			{
-				object objectValue18 = RuntimeHelpers.GetObjectValue(Activator.CreateInstance(typeof(Color)));
-				value = (Color)objectValue18;
-			}
-			Button3.ForeColor = (Color)value;
-			if (Module1.ctlbc[Module1.body_color] != null)
-			{
-				object objectValue19 = RuntimeHelpers.GetObjectValue(Module1.ctlbc[Module1.body_color]);
-				value = (Color)objectValue19;
-			}
-			else
-			{
-				object objectValue20 = RuntimeHelpers.GetObjectValue(Activator.CreateInstance(typeof(Color)));
-				value = (Color)objectValue20;
-			}
-			Button5.BackColor = (Color)value;
-			if (Module1.ctlfc[Module1.body_color] != null)
-			{
-				object objectValue21 = RuntimeHelpers.GetObjectValue(Module1.ctlfc[Module1.body_color]);
-				value = (Color)objectValue21;
-			}
-			else
-			{
-				object objectValue22 = RuntimeHelpers.GetObjectValue(Activator.CreateInstance(typeof(Color)));
-				value = (Color)objectValue22;
-			}
-			Button5.ForeColor = (Color)value;
-			if (Module1.ctlbc[Module1.body_color] != null)
-			{
-				object objectValue23 = RuntimeHelpers.GetObjectValue(Module1.ctlbc[Module1.body_color]);
-				value = (Color)objectValue23;
-			}
-			else
-			{
-				object objectValue24 = RuntimeHelpers.GetObjectValue(Activator.CreateInstance(typeof(Color)));
-				value = (Color)objectValue24;
-			}
-			Button6.BackColor = (Color)value;
-			if (Module1.ctlfc[Module1.body_color] != null)
-			{
-				object objectValue25 = RuntimeHelpers.GetObjectValue(Module1.ctlfc[Module1.body_color]);
-				value = (Color)objectValue25;
-			}
-			else
-			{
-				object objectValue26 = RuntimeHelpers.GetObjectValue(Activator.CreateInstance(typeof(Color)));
-				value = (Color)objectValue26;
-			}
-			Button6.ForeColor = (Color)value;
-			if (Module1.ctlbc[Module1.body_color] != null)
-			{
-				object objectValue27 = RuntimeHelpers.GetObjectValue(Module1.ctlbc[Module1.body_color]);
-				value = (Color)objectValue27;
-			}
-			else
-			{
-				object objectValue28 = RuntimeHelpers.GetObjectValue(Activator.CreateInstance(typeof(Color)));
-				value = (Color)objectValue28;
-			}
-			Button4.BackColor = (Color)value;
-			if (Module1.ctlfc[Module1.body_color] != null)
-			{
-				object objectValue29 = RuntimeHelpers.GetObjectValue(Module1.ctlfc[Module1.body_color]);
-				value = (Color)objectValue29;
-			}
-			else
-			{
-				object objectValue30 = RuntimeHelpers.GetObjectValue(Activator.CreateInstance(typeof(Color)));
-				value = (Color)objectValue30;
-			}
-			Button4.ForeColor = (Color)value;
+			BackColor = (Color)(Module1.fbc[Module1.body_color] ?? Color.Empty);
+			Label1.BackColor = (Color)(Module1.ctlbc[Module1.body_color] ?? Color.Empty);
+			Label1.ForeColor = (Color)(Module1.ctlfc[Module1.body_color] ?? Color.Empty);
+			Button1.BackColor = (Color)(Module1.ctlbc[Module1.body_color] ?? Color.Empty);
+			Button1.ForeColor = (Color)(Module1.ctlfc[Module1.body_color] ?? Color.Empty);
+			Button2.BackColor = (Color)(Module1.ctlbc[Module1.body_color] ?? Color.Empty);
+			Button2.ForeColor = (Color)(Module1.ctlfc[Module1.body_color] ?? Color.Empty);
+			Button3.BackColor = (Color)(Module1.ctlbc[Module1.body_color] ?? Color.Empty);
+			Button3.ForeColor = (Color)(Module1.ctlfc[Module1.body_color] ?? Color.Empty);
+			Button5.BackColor = (Color)(Module1.ctlbc[Module1.body_color] ?? Color.Empty);
+			Button5.ForeColor = (Color)(Module1.ctlfc[Module1.body_color] ?? Color.Empty);
+			Button6.BackColor = (Color)(Module1.ctlbc[Module1.body_color] ?? Color.Empty);
+			Button6.ForeColor = (Color)(Module1.ctlfc[Module1.body_color] ?? Color.Empty);
+			Button4.BackColor = (Color)(Module1.ctlbc[Module1.body_color] ?? Color.Empty);
+			Button4.ForeColor = (Color)(Module1.ctlfc[Module1.body_color] ?? Color.Empty);
 			return null;
 		}
 
@@ -730,9 +569,9 @@ namespace FENNOVO
 			checked
 			{
 				FileSystem.FileOpen(1, "..\\..\\VELRERO_SHOPPERS_member_input\\bin\\color_set.txt", OpenMode.Input);
-				string Expression = null;
-				FileSystem.Input(1, ref Expression);
-				Module1.body_color = (int)Math.Round(Conversion.Val(Expression));
+				string data = null;
+				FileSystem.Input(1, ref data);
+				Module1.body_color = (int)Math.Round(Conversion.Val(data));
 				color_set.screen_color_set();
 				FileSystem.FileClose();
 				set_me_nomal();
@@ -760,41 +599,41 @@ namespace FENNOVO
 				string fileName = saveFileDialog.FileName;
 				checked
 				{
-					string Left = null;
+					string sysname = null;
 					FileSystem.FileOpen(1, fileName + ".システムテーブル.csv", OpenMode.Output);
 					Module1.setCon();
 					Module1.SQLCmd.CommandText = "SELECT * from システム";
 					Module1.SQLRead = Module1.SQLCmd.ExecuteReader();
 					if (Module1.SQLRead.Read())
 					{
-						Left = Strings.Trim(Module1.SQLRead.GetString(0));
-						string Left2 = Strings.Trim(Module1.SQLRead.GetString(1));
-						string Left3 = Strings.Trim(Module1.SQLRead.GetString(2));
-						string Left4 = Strings.Trim(Module1.SQLRead.GetString(3));
-						string Left5 = Strings.Trim(Module1.SQLRead.GetString(4));
-						string Left6 = Strings.Trim(Module1.SQLRead.GetString(5));
-						string Left7 = Strings.Trim(Module1.SQLRead.GetString(6));
-						string Left8 = Strings.Trim(Module1.SQLRead.GetString(7));
-						string Left9 = Strings.Trim(Module1.SQLRead.GetString(8));
-						string Left10 = Strings.Trim(Module1.SQLRead.GetString(9));
-						string Left11 = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(10)));
-						string Left12 = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(11)));
-						string Left13 = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(12)));
-						string Left14 = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(13)));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left2));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left3));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left4));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left5));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left6));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left7));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left8));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left9));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left10));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left11));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left12));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left13));
-						FileSystem.WriteLine(1, RuntimeHelpers.GetObjectValue(Left14));
+						sysname = Strings.Trim(Module1.SQLRead.GetString(0));
+						string chr = Strings.Trim(Module1.SQLRead.GetString(1));
+						string tel = Strings.Trim(Module1.SQLRead.GetString(2));
+						string zip = Strings.Trim(Module1.SQLRead.GetString(3));
+						string add = Strings.Trim(Module1.SQLRead.GetString(4));
+						string pop = Strings.Trim(Module1.SQLRead.GetString(5));
+						string smtp = Strings.Trim(Module1.SQLRead.GetString(6));
+						string address = Strings.Trim(Module1.SQLRead.GetString(7));
+						string id = Strings.Trim(Module1.SQLRead.GetString(8));
+						string pass = Strings.Trim(Module1.SQLRead.GetString(9));
+						string sdate = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(10)));
+						string ldate = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(11)));
+						string bdate = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(12)));
+						string ldate2 = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(13)));
+						FileSystem.Write(1, sysname);
+						FileSystem.Write(1, chr);
+						FileSystem.Write(1, tel);
+						FileSystem.Write(1, zip);
+						FileSystem.Write(1, add);
+						FileSystem.Write(1, pop);
+						FileSystem.Write(1, smtp);
+						FileSystem.Write(1, address);
+						FileSystem.Write(1, id);
+						FileSystem.Write(1, pass);
+						FileSystem.Write(1, sdate);
+						FileSystem.Write(1, ldate);
+						FileSystem.Write(1, bdate);
+						FileSystem.WriteLine(1, ldate2);
 					}
 					FileSystem.FileClose(1);
 					Module1.clsCon();
@@ -803,7 +642,7 @@ namespace FENNOVO
 					Module1.SQLCmd.Parameters.Clear();
 					Module1.SQLCmd.Parameters.AddWithValue("@lastBackup", StringType.FromDate(DateAndTime.Now));
 					Module1.SQLCmd.Parameters.AddWithValue("@updatedAt", StringType.FromDate(DateAndTime.Now));
-					Module1.SQLCmd.Parameters.AddWithValue("@shopName", Left ?? "");
+					Module1.SQLCmd.Parameters.AddWithValue("@shopName", sysname ?? "");
 					Module1.SQLCmd.ExecuteNonQuery();
 					Module1.SQLCmd.Parameters.Clear();
 					Module1.clsCon();
@@ -813,14 +652,12 @@ namespace FENNOVO
 					Module1.SQLRead = Module1.SQLCmd.ExecuteReader();
 					if (Module1.SQLRead.Read())
 					{
-						SqlMoney sqlMoney = Module1.SQLRead.GetSqlMoney(0);
-						int Expression = Convert.ToInt32(sqlMoney.ToDecimal());
-						sqlMoney = Module1.SQLRead.GetSqlMoney(1);
-						int Expression2 = Convert.ToInt32(sqlMoney.ToDecimal());
-						string Left15 = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(2)));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Expression));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Expression2));
-						FileSystem.WriteLine(1, RuntimeHelpers.GetObjectValue(Left15));
+						int rate = Convert.ToInt32(Module1.SQLRead.GetSqlMoney(0).ToDecimal());
+						int urate = Convert.ToInt32(Module1.SQLRead.GetSqlMoney(1).ToDecimal());
+						string ddate = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(2)));
+						FileSystem.Write(1, rate);
+						FileSystem.Write(1, urate);
+						FileSystem.WriteLine(1, ddate);
 					}
 					FileSystem.FileClose(1);
 					Module1.clsCon();
@@ -830,46 +667,44 @@ namespace FENNOVO
 					Module1.SQLRead = Module1.SQLCmd.ExecuteReader();
 					while (Module1.SQLRead.Read())
 					{
-						Left = Strings.Trim(Module1.SQLRead.GetString(0));
-						string Left2 = Strings.Trim(Module1.SQLRead.GetString(1));
-						string Left3 = Strings.Trim(Module1.SQLRead.GetString(2));
-						string Left4 = Strings.Trim(Module1.SQLRead.GetString(3));
-						int Expression = IntegerType.FromString(Strings.Trim(StringType.FromInteger(Module1.SQLRead.GetInt32(4))));
-						string Left16 = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(5)));
-						string Left17 = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(6)));
-						string Left18 = Strings.Trim(Module1.SQLRead.GetString(7));
-						string Left19 = Strings.Trim(Module1.SQLRead.GetString(8));
-						string Left20 = Strings.Trim(Module1.SQLRead.GetString(9));
-						string Left21 = Strings.Trim(Module1.SQLRead.GetString(10));
-						string Left22 = Strings.Trim(Module1.SQLRead.GetString(11));
-						string Left23 = Strings.Trim(Module1.SQLRead.GetString(12));
-						string Left24 = Strings.Trim(Module1.SQLRead.GetString(13));
-						SqlMoney sqlMoney2 = Module1.SQLRead.GetSqlMoney(14);
-						int Expression2 = Convert.ToInt32(sqlMoney2.ToDecimal());
-						string Left25 = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(15)));
-						sqlMoney2 = Module1.SQLRead.GetSqlMoney(16);
-						string Left26 = StringType.FromInteger(Convert.ToInt32(sqlMoney2.ToDecimal()));
-						string Left27 = Strings.Trim(StringType.FromObject(Module1.SQLRead.GetValue(17)));
-						string Left28 = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(18)));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left2));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left3));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left4));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Expression));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left16));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left17));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left18));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left19));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left20));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left21));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left22));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left23));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left24));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Expression2));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left25));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left26));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left27));
-						FileSystem.WriteLine(1, RuntimeHelpers.GetObjectValue(Left28));
+						string kno = Strings.Trim(Module1.SQLRead.GetString(0));
+						string kcode = Strings.Trim(Module1.SQLRead.GetString(1));
+						string kname = Strings.Trim(Module1.SQLRead.GetString(2));
+						string yomigana = Strings.Trim(Module1.SQLRead.GetString(3));
+						int sex = Module1.SQLRead.GetInt32(4);
+						string birthday = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(5)));
+						string ldate = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(6)));
+						string zipno = Strings.Trim(Module1.SQLRead.GetString(7));
+						string add1 = Strings.Trim(Module1.SQLRead.GetString(8));
+						string add2 = Strings.Trim(Module1.SQLRead.GetString(9));
+						string infoA = Strings.Trim(Module1.SQLRead.GetString(10));
+						string infoB = Strings.Trim(Module1.SQLRead.GetString(11));
+						string infoC = Strings.Trim(Module1.SQLRead.GetString(12));
+						string email = Strings.Trim(Module1.SQLRead.GetString(13));
+						int lcnt = Convert.ToInt32(Module1.SQLRead.GetSqlMoney(14).ToDecimal());
+						string lcdate = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(15)));
+						string point = StringType.FromInteger(Convert.ToInt32(Module1.SQLRead.GetSqlMoney(16).ToDecimal()));
+						string alive = Strings.Trim(StringType.FromObject(Module1.SQLRead.GetValue(17)));
+						string tdate = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(18)));
+						FileSystem.Write(1, kno);
+						FileSystem.Write(1, kcode);
+						FileSystem.Write(1, kname);
+						FileSystem.Write(1, yomigana);
+						FileSystem.Write(1, sex);
+						FileSystem.Write(1, birthday);
+						FileSystem.Write(1, ldate);
+						FileSystem.Write(1, zipno);
+						FileSystem.Write(1, add1);
+						FileSystem.Write(1, add2);
+						FileSystem.Write(1, infoA);
+						FileSystem.Write(1, infoB);
+						FileSystem.Write(1, infoC);
+						FileSystem.Write(1, email);
+						FileSystem.Write(1, lcnt);
+						FileSystem.Write(1, lcdate);
+						FileSystem.Write(1, point);
+						FileSystem.Write(1, alive);
+						FileSystem.WriteLine(1, tdate);
 					}
 					FileSystem.FileClose(1);
 					Module1.clsCon();
@@ -879,25 +714,20 @@ namespace FENNOVO
 					Module1.SQLRead = Module1.SQLCmd.ExecuteReader();
 					while (Module1.SQLRead.Read())
 					{
-						Left = Strings.Trim(Module1.SQLRead.GetString(0));
-						SqlMoney sqlMoney3 = Module1.SQLRead.GetSqlMoney(1);
-						int Expression = Convert.ToInt32(sqlMoney3.ToDecimal());
-						sqlMoney3 = Module1.SQLRead.GetSqlMoney(2);
-						int Expression2 = Convert.ToInt32(sqlMoney3.ToDecimal());
-						sqlMoney3 = Module1.SQLRead.GetSqlMoney(3);
-						int Expression3 = Convert.ToInt32(sqlMoney3.ToDecimal());
-						sqlMoney3 = Module1.SQLRead.GetSqlMoney(4);
-						int Expression4 = Convert.ToInt32(sqlMoney3.ToDecimal());
-						sqlMoney3 = Module1.SQLRead.GetSqlMoney(5);
-						int Expression5 = Convert.ToInt32(sqlMoney3.ToDecimal());
-						string Left29 = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(6)));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Left));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Expression));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Expression2));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Expression3));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Expression4));
-						FileSystem.Write(1, RuntimeHelpers.GetObjectValue(Expression5));
-						FileSystem.WriteLine(1, RuntimeHelpers.GetObjectValue(Left29));
+						string kcode = Strings.Trim(Module1.SQLRead.GetString(0));
+						int bpoint = Convert.ToInt32(Module1.SQLRead.GetSqlMoney(1).ToDecimal());
+						int addpoint = Convert.ToInt32(Module1.SQLRead.GetSqlMoney(2).ToDecimal());
+						int apoint = Convert.ToInt32(Module1.SQLRead.GetSqlMoney(3).ToDecimal());
+						int axpoint = Convert.ToInt32(Module1.SQLRead.GetSqlMoney(4).ToDecimal());
+						int ratepoint = Convert.ToInt32(Module1.SQLRead.GetSqlMoney(5).ToDecimal());
+						string tdate = Strings.Trim(StringType.FromDate(Module1.SQLRead.GetDateTime(6)));
+						FileSystem.Write(1, kcode);
+						FileSystem.Write(1, bpoint);
+						FileSystem.Write(1, addpoint);
+						FileSystem.Write(1, apoint);
+						FileSystem.Write(1, axpoint);
+						FileSystem.Write(1, ratepoint);
+						FileSystem.WriteLine(1, tdate);
 					}
 					FileSystem.FileClose(1);
 					Module1.clsCon();
@@ -913,9 +743,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn3ImageFileName = Image.FromFile("m011.bmp");
+			Image image = Image.FromFile("m011.bmp");
 			Button3.BackgroundImage?.Dispose();
-			Button3.BackgroundImage = btn3ImageFileName;
+			Button3.BackgroundImage = image;
 		}
 
 		private void Button3_MouseLeave(object sender, EventArgs e)
@@ -924,9 +754,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn3ImageFileName = Image.FromFile("m010.bmp");
+			Image image = Image.FromFile("m010.bmp");
 			Button3.BackgroundImage?.Dispose();
-			Button3.BackgroundImage = btn3ImageFileName;
+			Button3.BackgroundImage = image;
 		}
 
 		private void Button2_MouseEnter(object sender, EventArgs e)
@@ -935,9 +765,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn2ImageFileName = Image.FromFile("m051.bmp");
+			Image image = Image.FromFile("m051.bmp");
 			Button2.BackgroundImage?.Dispose();
-			Button2.BackgroundImage = btn2ImageFileName;
+			Button2.BackgroundImage = image;
 		}
 
 		private void Button2_MouseLeave(object sender, EventArgs e)
@@ -946,9 +776,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn2ImageFileName = Image.FromFile("m050.bmp");
+			Image image = Image.FromFile("m050.bmp");
 			Button2.BackgroundImage?.Dispose();
-			Button2.BackgroundImage = btn2ImageFileName;
+			Button2.BackgroundImage = image;
 		}
 
 		private void Button1_MouseEnter(object sender, EventArgs e)
@@ -957,9 +787,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn1ImageFileName = Image.FromFile("m031.bmp");
+			Image image = Image.FromFile("m031.bmp");
 			Button1.BackgroundImage?.Dispose();
-			Button1.BackgroundImage = btn1ImageFileName;
+			Button1.BackgroundImage = image;
 		}
 
 		private void Button1_MouseLeave(object sender, EventArgs e)
@@ -968,9 +798,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn1ImageFileName = Image.FromFile("m030.bmp");
+			Image image = Image.FromFile("m030.bmp");
 			Button1.BackgroundImage?.Dispose();
-			Button1.BackgroundImage = btn1ImageFileName;
+			Button1.BackgroundImage = image;
 		}
 
 		private void Button4_MouseEnter(object sender, EventArgs e)
@@ -979,9 +809,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn4ImageFileName = Image.FromFile("m041.bmp");
+			Image image = Image.FromFile("m041.bmp");
 			Button4.BackgroundImage?.Dispose();
-			Button4.BackgroundImage = btn4ImageFileName;
+			Button4.BackgroundImage = image;
 		}
 
 		private void Button4_MouseLeave(object sender, EventArgs e)
@@ -990,9 +820,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn4ImageFileName = Image.FromFile("m040.bmp");
+			Image image = Image.FromFile("m040.bmp");
 			Button4.BackgroundImage?.Dispose();
-			Button4.BackgroundImage = btn4ImageFileName;
+			Button4.BackgroundImage = image;
 		}
 
 		private void Button5_MouseEnter(object sender, EventArgs e)
@@ -1001,9 +831,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn5ImageFileName = Image.FromFile("m061.bmp");
+			Image image = Image.FromFile("m061.bmp");
 			Button5.BackgroundImage?.Dispose();
-			Button5.BackgroundImage = btn5ImageFileName;
+			Button5.BackgroundImage = image;
 		}
 
 		private void Button5_MouseLeave(object sender, EventArgs e)
@@ -1012,9 +842,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn5ImageFileName = Image.FromFile("m060.bmp");
+			Image image = Image.FromFile("m060.bmp");
 			Button5.BackgroundImage?.Dispose();
-			Button5.BackgroundImage = btn5ImageFileName;
+			Button5.BackgroundImage = image;
 		}
 
 		private void Button6_MouseEnter(object sender, EventArgs e)
@@ -1023,9 +853,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn6ImageFileName = Image.FromFile("m021.bmp");
+			Image image = Image.FromFile("m021.bmp");
 			Button6.BackgroundImage?.Dispose();
-			Button6.BackgroundImage = btn6ImageFileName;
+			Button6.BackgroundImage = image;
 		}
 
 		private void Button6_MouseLeave(object sender, EventArgs e)
@@ -1034,9 +864,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn6ImageFileName = Image.FromFile("m020.bmp");
+			Image image = Image.FromFile("m020.bmp");
 			Button6.BackgroundImage?.Dispose();
-			Button6.BackgroundImage = btn6ImageFileName;
+			Button6.BackgroundImage = image;
 		}
 
 		private object go_regest()
@@ -1052,9 +882,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn1ImageFileName = Image.FromFile("m031.bmp");
+			Image image = Image.FromFile("m031.bmp");
 			Button1.BackgroundImage?.Dispose();
-			Button1.BackgroundImage = btn1ImageFileName;
+			Button1.BackgroundImage = image;
 		}
 
 		private void Button1_LostFocus(object sender, EventArgs e)
@@ -1063,9 +893,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn1ImageFileName = Image.FromFile("m030.bmp");
+			Image image = Image.FromFile("m030.bmp");
 			Button1.BackgroundImage?.Dispose();
-			Button1.BackgroundImage = btn1ImageFileName;
+			Button1.BackgroundImage = image;
 		}
 
 		private void Button2_GotFocus(object sender, EventArgs e)
@@ -1074,9 +904,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn2ImageFileName = Image.FromFile("m051.bmp");
+			Image image = Image.FromFile("m051.bmp");
 			Button2.BackgroundImage?.Dispose();
-			Button2.BackgroundImage = btn2ImageFileName;
+			Button2.BackgroundImage = image;
 		}
 
 		private void Button2_LostFocus(object sender, EventArgs e)
@@ -1085,9 +915,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn2ImageFileName = Image.FromFile("m050.bmp");
+			Image image = Image.FromFile("m050.bmp");
 			Button2.BackgroundImage?.Dispose();
-			Button2.BackgroundImage = btn2ImageFileName;
+			Button2.BackgroundImage = image;
 		}
 
 		private void Button3_GotFocus(object sender, EventArgs e)
@@ -1096,9 +926,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn3ImageFileName = Image.FromFile("m011.bmp");
+			Image image = Image.FromFile("m011.bmp");
 			Button3.BackgroundImage?.Dispose();
-			Button3.BackgroundImage = btn3ImageFileName;
+			Button3.BackgroundImage = image;
 		}
 
 		private void Button3_LostFocus(object sender, EventArgs e)
@@ -1107,9 +937,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn3ImageFileName = Image.FromFile("m010.bmp");
+			Image image = Image.FromFile("m010.bmp");
 			Button3.BackgroundImage?.Dispose();
-			Button3.BackgroundImage = btn3ImageFileName;
+			Button3.BackgroundImage = image;
 		}
 
 		private void Button4_GotFocus(object sender, EventArgs e)
@@ -1118,9 +948,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn4ImageFileName = Image.FromFile("m041.bmp");
+			Image image = Image.FromFile("m041.bmp");
 			Button4.BackgroundImage?.Dispose();
-			Button4.BackgroundImage = btn4ImageFileName;
+			Button4.BackgroundImage = image;
 		}
 
 		private void Button4_LostFocus(object sender, EventArgs e)
@@ -1129,9 +959,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn4ImageFileName = Image.FromFile("m040.bmp");
+			Image image = Image.FromFile("m040.bmp");
 			Button4.BackgroundImage?.Dispose();
-			Button4.BackgroundImage = btn4ImageFileName;
+			Button4.BackgroundImage = image;
 		}
 
 		private void Button5_GotFocus(object sender, EventArgs e)
@@ -1140,9 +970,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn5ImageFileName = Image.FromFile("m061.bmp");
+			Image image = Image.FromFile("m061.bmp");
 			Button5.BackgroundImage?.Dispose();
-			Button5.BackgroundImage = btn5ImageFileName;
+			Button5.BackgroundImage = image;
 		}
 
 		private void Button5_LostFocus(object sender, EventArgs e)
@@ -1151,9 +981,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn5ImageFileName = Image.FromFile("m060.bmp");
+			Image image = Image.FromFile("m060.bmp");
 			Button5.BackgroundImage?.Dispose();
-			Button5.BackgroundImage = btn5ImageFileName;
+			Button5.BackgroundImage = image;
 		}
 
 		private void Button6_GotFocus(object sender, EventArgs e)
@@ -1162,9 +992,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn6ImageFileName = Image.FromFile("m021.bmp");
+			Image image = Image.FromFile("m021.bmp");
 			Button6.BackgroundImage?.Dispose();
-			Button6.BackgroundImage = btn6ImageFileName;
+			Button6.BackgroundImage = image;
 		}
 
 		private void Button6_LostFocus(object sender, EventArgs e)
@@ -1173,9 +1003,9 @@ namespace FENNOVO
 			{
 				return;
 			}
-			Image btn6ImageFileName = Image.FromFile("m020.bmp");
+			Image image = Image.FromFile("m020.bmp");
 			Button6.BackgroundImage?.Dispose();
-			Button6.BackgroundImage = btn6ImageFileName;
+			Button6.BackgroundImage = image;
 		}
 	}
 }
