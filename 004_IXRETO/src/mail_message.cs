@@ -216,7 +216,7 @@ namespace IXRETO
 				FileSystem.FileCopy(TextBox4.Text, "..\\..\\VELRERO_SHOPPERS_member_input\\bin\\logo.bmp");
 			}
 
-			if (qr.EncodeData(1, 1, false, -1, 5, "test test001", ".\\outpics.jpg", false, (byte)255, (byte)255) < 0)
+			if (qr.EncodeData(1, 1, false, -1, 5, "test test001", ".\\outpics.jpg", false, 255, 255) < 0)
 			{
 				Interaction.MsgBox("QRえらー", MsgBoxStyle.OkOnly);
 			}
@@ -318,7 +318,7 @@ namespace IXRETO
 				FileSystem.FileCopy(TextBox4.Text, "..\\..\\VELRERO_SHOPPERS_member_input\\bin\\logo.bmp");
 			}
 
-			if (qr.EncodeData(1, 1, false, -1, 5, "test test001", ".\\outpics.jpg", false, (byte)255, (byte)255) < 0)
+			if (qr.EncodeData(1, 1, false, -1, 5, "test test001", ".\\outpics.jpg", false, 255, 255) < 0)
 			{
 				Interaction.MsgBox("QRえらー", MsgBoxStyle.OkOnly);
 			}
@@ -555,7 +555,7 @@ namespace IXRETO
 					FileSystem.Kill("..\\..\\VELRERO_SHOPPERS_member_input\\bin\\logo.bmp");
 				}
 				TextBox4.Text = "";
-				if ((PictureBox1.Image is null) == false)
+				if (PictureBox1.Image != null)
 				{
 					PictureBox1.Image.Dispose();
 				}
