@@ -1,11 +1,12 @@
 #!/usr/bin/env bash
 # Builds every part (SHOPPERS.slnx) and lays out dist/ as ../shared/DESIGN.md gives it: each
-# program in dist/<Name>/bin with the data files it reads at start (install/), blank placeholder
-# bitmaps for the images the code loads by name, and an empty c: folder where the code names c:\.
+# program in dist/<Name>/bin with the data files it reads at start (install/; a file dist/ holds
+# already, such as a template the shop edited, stays), blank placeholder bitmaps for the images
+# the code loads by name, and an empty c: folder where the code names c:\.
 set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build SHOPPERS.slnx -nologo -v q -clp:ErrorsOnly
-[ -d install ] && cp -r install/. dist/
+[ -d install ] && cp -rn install/. dist/
 
 # The X11 stand-in for user32/gdi32 (stubs/win32), beside every CYDERIX.dll that picmarg runs from.
 mkdir -p dist/stubs/native
