@@ -1,4 +1,5 @@
 using System;
+using System.IO;
 using System.Reflection;
 
 namespace Helpers
@@ -34,6 +35,24 @@ namespace Helpers
 			System.IO.Directory.CreateDirectory(dir);
 			Environment.CurrentDirectory = dir;
 			return dir;
+		}
+
+		/// <summary>A program's bin folder under top as a fresh install lays it out: the data files
+		/// the repository ships (install/) and the bitmaps of dist/, but not what the programs wrote
+		/// there for a user (the logo, the card, edited templates).</summary>
+		public static string Install(string top, string program)
+		{
+			string repo = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..");
+			string bin = Path.Combine(top, program, "bin");
+			Directory.CreateDirectory(bin);
+			string data = Path.Combine(repo, "install", program, "bin");
+			if (Directory.Exists(data))
+				foreach (string file in Directory.GetFiles(data))
+					File.Copy(file, Path.Combine(bin, Path.GetFileName(file)));
+			foreach (string bmp in Directory.GetFiles(Path.Combine(repo, "dist", program, "bin"), "*.bmp"))
+				if (Path.GetFileName(bmp) != "logo.bmp" && Path.GetFileName(bmp) != "gousei.bmp")
+					File.Copy(bmp, Path.Combine(bin, Path.GetFileName(bmp)));
+			return bin;
 		}
 	}
 }

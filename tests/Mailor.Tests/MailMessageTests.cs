@@ -11,19 +11,12 @@ namespace Mailor.Tests
 {
 	public class MailMessageTests
 	{
-		/// <summary>The mailer's bin folder with the data folders beside it, as dist/ lays them out.</summary>
+		/// <summary>The mailer's bin folder with the data folders beside it, as a fresh install lays them out.</summary>
 		private static string Layout()
 		{
 			string top = Handler.WorkDir("mailor");
-			string dist = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "dist");
 			foreach (string program in new[] { "VELRERO_SHOPPERS_member_input", "VELRERO_SHOPPERS_Pointset", "PELTEBEX", "SHOPPERS_MAILOR" })
-			{
-				string bin = Path.Combine(top, program, "bin");
-				Directory.CreateDirectory(bin);
-				foreach (string file in Directory.GetFiles(Path.Combine(dist, program, "bin")))
-					if (file.EndsWith(".txt") || file.EndsWith(".bmp"))
-						File.Copy(file, Path.Combine(bin, Path.GetFileName(file)));
-			}
+				Handler.Install(top, program);
 			Environment.CurrentDirectory = Path.Combine(top, "SHOPPERS_MAILOR", "bin");
 			return top;
 		}

@@ -5,18 +5,13 @@ using Helpers;
 namespace Members.Tests
 {
 	/// <summary>The install layout around a test: the member input program's bin folder (its
-	/// data files and bitmaps from dist/) and the search program's bin folder beside it.</summary>
+	/// data files and bitmaps, as a fresh install has them) and the search program's bin folder beside it.</summary>
 	static class Shop
 	{
 		public static string MemberInput(string name)
 		{
 			string top = Handler.WorkDir(name);
-			string bin = Path.Combine(top, "VELRERO_SHOPPERS_member_input", "bin");
-			Directory.CreateDirectory(bin);
-			string dist = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "dist", "VELRERO_SHOPPERS_member_input", "bin");
-			foreach (string file in Directory.GetFiles(dist))
-				if (file.EndsWith(".txt") || file.EndsWith(".bmp"))
-					File.Copy(file, Path.Combine(bin, Path.GetFileName(file)));
+			string bin = Handler.Install(top, "VELRERO_SHOPPERS_member_input");
 			Directory.CreateDirectory(Path.Combine(top, "VELRERO_SHOPPERS_search", "bin"));
 			Environment.CurrentDirectory = bin;
 			return bin;

@@ -47,8 +47,7 @@ namespace Menu.Tests
 			string bin = Path.Combine(top, "VELROREX", "bin");
 			Directory.CreateDirectory(bin);
 			if (bitmaps)
-				foreach (string bmp in Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "dist", "VELROREX", "bin"), "*.bmp"))
-					File.Copy(bmp, Path.Combine(bin, Path.GetFileName(bmp)));
+				Handler.Install(top, "VELROREX");
 			Environment.CurrentDirectory = bin;
 			return bin;
 		}
