@@ -3,9 +3,11 @@
 # the velrero database (db/velrero.sql, applied through the SQL Server stand-in's translation)
 # the SQL Server stand-in on 127.0.0.1:1433 (stubs/sqlserver, built by build.sh) and an SMTP sink
 # on 127.0.0.1:25 (Python's smtpd DebuggingServer, which prints each mail to dist/logs/smtp.log).
+# Settings (environment): LOGS (dist/logs), PG_CONNECTION (the stand-in's database, see
+# stubs/sqlserver). With --postgres it starts PostgreSQL alone.
 set -euo pipefail
 top=$(cd "$(dirname "$0")/.." && pwd)
-logs=$top/dist/logs
+logs=${LOGS:-$top/dist/logs}
 mkdir -p "$logs"
 
 listening() { (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev/null; }
@@ -19,6 +21,7 @@ user=$(id -un)
 if [ "$user" != postgres ] && ! su postgres -c "psql -tAc \"select 1 from pg_roles where rolname = '$user'\"" | grep -q 1; then
   su postgres -c "createuser -s $user"
 fi
+[ "${1:-}" = --postgres ] && exit 0
 dotnet "$top/dist/stubs/sqlserver/sqlserver.dll" --setup "$top/db/velrero.sql"
 
 if ! listening "${TDS_PORT:-1433}"; then
